@@ -1,0 +1,263 @@
+Option Strict On
+
+Imports System.Drawing
+Imports System.Drawing.Image
+Imports System.Drawing.Printing
+Imports System.IO
+
+Imports System.Math
+Imports itfc=iTextSharp.text
+
+''' <summary>
+''' Holds one print job: each photo is expanded into one slot per requested copy, and the page
+''' handler walks those slots one page at a time.
+''' </summary>
+Public Class clsPrint
+
+    Friend WithEvents objPrtDoc As PrintDocument
+
+    Private intCurrentPrint As Integer
+    Private objPictureArray() As clsPicture
+    Private intDateDrawIdx As Integer
+    Private strPrintFilePathArray() As String
+    Private datePrintPicDateArray() As Date
+    Private intTotalPrintCnt As Integer
+    Private intPrintedCnt As Integer
+
+    Sub New()
+
+        objPrtDoc = New PrintDocument()
+
+        objPrtDoc.DefaultPageSettings.Landscape = True
+        objPrtDoc.DefaultPageSettings.Margins.Top = 0
+        objPrtDoc.DefaultPageSettings.Margins.Bottom = 0
+        objPrtDoc.DefaultPageSettings.Margins.Left = 0
+        objPrtDoc.DefaultPageSettings.Margins.Right = 0
+
+    End Sub
+
+    Public Sub Print(ByVal p_objPictureArray() As clsPicture, ByVal strMethod As String)
+
+        Dim intBufPrintCnt As Integer
+        Dim intCopyCnt As Integer
+        Dim objPPD As New PrintPreviewDialog
+        Dim intPictureIdx As Integer
+
+        'コピーで読み込む。
+        objPictureArray = Nothing
+        ' Array.Clone copies only the array, so the clsPicture objects stay shared with the
+        ' caller.
+        objPictureArray = CType(p_objPictureArray.Clone(), clsPicture())
+
+        '印刷実施件数をカウントする。
+        intTotalPrintCnt = 0
+        For intCurrentPrint = 0 To objPictureArray.Length - 1
+
+            intTotalPrintCnt += objPictureArray(intCurrentPrint).PrintCount
+        Next
+
+        ' When every PrintCount is zero, nothing is printed or previewed and the slot arrays keep
+        ' their old contents.
+        If intTotalPrintCnt > 0 Then
+
+            '印刷実施件数のサイズを拡張する。
+            ReDim Preserve strPrintFilePathArray(intTotalPrintCnt - 1)
+            ReDim Preserve datePrintPicDateArray(intTotalPrintCnt - 1)
+
+            '印刷対象データを印刷実施件数分配列に格納する。
+            intBufPrintCnt = 0
+            For intPictureIdx = 0 To (objPictureArray.Length - 1)
+
+                ' Copies of a photo take consecutive slots, so counts of 2 and 1 give slots A, A,
+                ' B.
+                For intCopyCnt = objPictureArray(intPictureIdx).PrintCount To 1 Step -1
+
+                    '印刷対象のデータをファイルパスとパスを生成するために必要なデータを
+                    '印刷実施件数分配列に格納する。
+                    strPrintFilePathArray(intBufPrintCnt) = objPictureArray(intPictureIdx).PictureId
+
+                    ' 1 stamps TalkDate and 2 stamps Modify. Any other value stores Nothing, which
+                    ' suppresses the stamp.
+                    If DateDrawIndex = 1 Then
+
+                        datePrintPicDateArray(intBufPrintCnt) = objPictureArray(intPictureIdx).TalkDate
+
+                    ElseIf DateDrawIndex = 2 Then
+
+                        datePrintPicDateArray(intBufPrintCnt) = objPictureArray(intPictureIdx).Modify
+
+                    Else
+
+                        datePrintPicDateArray(intBufPrintCnt) = Nothing
+
+                    End If
+
+                    intBufPrintCnt += 1
+
+                Next
+
+            Next
+
+            ' The page handler reads from this index, so each job starts at the first slot.
+            intPrintedCnt = 0
+
+            '引数が"Print"の場合は、コモンダイアログを経由しないで印刷。
+            If strMethod = "print" Then
+
+                Try
+
+                    objPrtDoc.Print()
+
+                Catch ex As Exception
+
+                    MsgBox("印刷処理は取り消されました。" & ex.Message, _
+                            MsgBoxStyle.Information, _
+                            "印刷")
+
+                End Try
+
+                '引数が"Preview"の場合は、コモンダイアログを経由して印刷プレビュー。
+            ElseIf strMethod = "preview" Then
+
+                objPPD.Document = objPrint.objPrtDoc
+                objPPD.ShowDialog()
+
+            End If
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Runs once per page. intPrintedCnt selects the slot, and HasMorePages decides whether another
+    ''' page follows.
+    ''' </summary>
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles objPrtDoc.PrintPage
+
+        Dim msFrame As FileStream
+        Dim imgTrgt As Image
+        Dim intImgWidth As Int32
+        Dim intImgHeight As Integer
+        Dim intDate_x As Integer
+        Dim intDate_Y As Integer
+        Dim intTextFontSize As Integer
+        Dim datDateData As Date
+        Dim strThisProcName As String
+
+        strThisProcName = "PrintPage"
+
+        g_objProcLog.write(strThisProcName, "I", ">>印刷開始")
+
+        msFrame = New FileStream(strPrintFilePathArray(intPrintedCnt), FileMode.Open, FileAccess.Read)
+
+        ' GDI+ needs the stream open for as long as the image is used, so the stream is closed
+        ' only after the image is disposed.
+        imgTrgt = Image.FromStream(msFrame, False, False)
+
+        g_objProcLog.write(strThisProcName, "I", "画像読み込み完了：" & strPrintFilePathArray(intPrintedCnt))
+        '印刷可能エリア設定
+        If objPrtDoc.DefaultPageSettings.Landscape Then
+
+            ' PrintableArea is always reported in portrait orientation. intImgHeight therefore
+            ' holds the drawn width, and intImgWidth holds the drawn height.
+            intImgHeight = CInt(objPrtDoc.DefaultPageSettings.PrintableArea.Height)
+            intImgWidth = CInt(objPrtDoc.DefaultPageSettings.PrintableArea.Width)
+
+        Else
+
+            intImgHeight = CInt(objPrtDoc.DefaultPageSettings.PrintableArea.Width)
+            intImgWidth = CInt(objPrtDoc.DefaultPageSettings.PrintableArea.Height)
+
+        End If
+        intImgHeight = intImgHeight - objPrtDoc.DefaultPageSettings.Margins.Left - objPrtDoc.DefaultPageSettings.Margins.Right
+        intImgWidth = intImgWidth - objPrtDoc.DefaultPageSettings.Margins.Top - objPrtDoc.DefaultPageSettings.Margins.Bottom
+
+        g_objProcLog.write(strThisProcName, "I", "余白LFFT:" & objPrtDoc.DefaultPageSettings.Margins.Left & " , TOP:" & objPrtDoc.DefaultPageSettings.Margins.Top _
+                                          & " , RIGHT:" & objPrtDoc.DefaultPageSettings.Margins.Right & " , BOTTOM:" & objPrtDoc.DefaultPageSettings.Margins.Bottom)
+
+        g_objProcLog.write(strThisProcName, "I", "印刷可能エリア：" & intImgHeight & " X " & intImgWidth)
+
+        ' The photo is stretched to fill the area, so its aspect ratio is not kept.
+        e.Graphics.DrawImage(imgTrgt, _
+                                objPrtDoc.DefaultPageSettings.Margins.Left, _
+                                objPrtDoc.DefaultPageSettings.Margins.Top, _
+                                intImgHeight, _
+                                intImgWidth)
+
+        '日付のプリントサイズを決定する。
+        If datePrintPicDateArray(intPrintedCnt) <> Nothing Then
+
+            ' For a 1100 x 850 area, the date goes at x 962 and y 786, in 16-point text.
+            intDate_x = CInt(intImgHeight * 175 / 200)
+            intDate_Y = CInt(intImgWidth * 185 / 200)
+            intTextFontSize = CInt((intImgHeight + intImgWidth) * 1 / 120)
+
+            datDateData = DirectCast(datePrintPicDateArray(intPrintedCnt), Date)
+
+            e.Graphics.DrawString(datDateData.ToString("yyyy.M.d"), _
+                                    New Font("Arial", intTextFontSize), _
+                                    Brushes.Red, intDate_x, intDate_Y, _
+                                    New StringFormat)
+        End If
+
+        intPrintedCnt += 1
+
+        '印刷枚数分のドキュメントイベントが終了すれば終了。
+        If intPrintedCnt >= intTotalPrintCnt Then
+
+            e.HasMorePages = False
+            ' A reset here lets a preview render the pages again from the first slot.
+            intPrintedCnt = 0
+
+        Else
+
+            e.HasMorePages = True
+
+        End If
+
+        imgTrgt.Dispose()
+        msFrame.Close()
+
+    End Sub
+
+    Public Property CurrentPrint() As Integer
+
+        Set(ByVal Value As Integer)
+            intCurrentPrint = Value
+        End Set
+
+        Get
+            Return intCurrentPrint
+        End Get
+
+    End Property
+
+    ''' <summary>
+    ''' Replacing the document moves the PrintPage handler to the new one, and the landscape and
+    ''' zero-margin settings from New are lost.
+    ''' </summary>
+    Public Property PrtDoc() As PrintDocument
+
+        Set(ByVal Value As PrintDocument)
+            objPrtDoc = Value
+        End Set
+
+        Get
+            Return objPrtDoc
+        End Get
+
+    End Property
+
+    Public Property DateDrawIndex() As Integer
+
+        Set(ByVal Value As Integer)
+            intDateDrawIdx = Value
+        End Set
+
+        Get
+            Return intDateDrawIdx
+        End Get
+
+    End Property
+
+End Class
