@@ -107,7 +107,7 @@ Public Class clsImport
 
         For i = 0 To strDirs.Length - 1
             'グループ名選択
-            strFolderName = strDirs(i).Substring(strDirs(i).LastIndexOf("\") + 1)
+            strFolderName = strDirs(i).Substring(strDirs(i).LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 
             If System.IO.Directory.GetFiles(strDirs(i), "*.jpg").Length > 0 Then
                 ' A folder counts as imported when a picgroup row has its path; that group is

@@ -277,7 +277,7 @@ Public Class clsPdf
         Dim strFiles() As String
         Dim strWorkFileName As String
 
-        strPdfWorkPath = g_strCurrentPath & "\pdfwork"
+        strPdfWorkPath = g_strCurrentPath & "/pdfwork"
         g_objProcLog.write("MakeWorkArrayPicture", "I", "■作業用写真ファイル＆配列作成開始")
         intPrintPicRecordCount = 0
         ' This count sizes the work array, so it must use the same PrintCount > 0 test as the loop
@@ -288,7 +288,7 @@ Public Class clsPdf
             End If
         Next
         g_objProcLog.write("MakeWorkArrayPicture", "I", "出力対象写真：" & CShort(intPrintPicRecordCount))
-        strPdfWorkPath = g_strCurrentPath & "\pdfwork"
+        strPdfWorkPath = g_strCurrentPath & "/pdfwork"
         If Not System.IO.Directory.Exists(strPdfWorkPath) Then
             System.IO.Directory.CreateDirectory(strPdfWorkPath)
         End If
@@ -313,13 +313,13 @@ Public Class clsPdf
                 ' is stretched. The same size is used again by scaleAbsolute in both callers.
                 plB = New Bitmap(img, p_intPictureWidth, p_intPictureHeight)
                 g_objProcLog.write("MakeWorkArrayPicture", "I", "画像イメージ（サイズ変更後）取得完了")
-                plB.Save(strPdfWorkPath & "\" & strWorkFileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                plB.Save(strPdfWorkPath & "/" & strWorkFileName, System.Drawing.Imaging.ImageFormat.Jpeg)
                 ' The image, bitmap and stream are released before the next file is opened, so no
                 ' source file stays open across iterations.
                 img.Dispose()
                 plB.Dispose()
                 fis.Close()
-                strPictureWorkArray(intMakedWorkPicCount, 0) = strPdfWorkPath & "\" & strWorkFileName
+                strPictureWorkArray(intMakedWorkPicCount, 0) = strPdfWorkPath & "/" & strWorkFileName
                 strPictureWorkArray(intMakedWorkPicCount, 1) = objPictureArray(j).PrintCount
                 ' TextMethodIndex 1 captions with the picture comment and 2 with PictureId. Any
                 ' other value leaves the caption empty.

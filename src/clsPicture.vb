@@ -586,10 +586,11 @@ Public Class clsPicture
             'ディレクトリを作成する
             IO.Directory.CreateDirectory(System.Windows.Forms.Application.StartupPath + "/preview")
         End If
-        ' Windows accepts both / and \, so this path falls inside the folder created just above.
+        ' GDI+ takes the path as it is, so "/" keeps it inside the folder created just above on
+        ' every system.
         Dim strPreviewPath As String
         strPreviewPath = System.Windows.Forms.Application.StartupPath + _
-                         "\preview\" + _
+                         "/preview/" + _
                          strPreviewId + ".jpg"
 
         Dim fs As New FileStream(strPictureId, FileMode.Open, FileAccess.Read)

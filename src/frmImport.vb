@@ -141,6 +141,55 @@ Public Class frmImport
 
     End Sub
 
+    ' 取込開始押下
+    Private Sub cmdImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        If txtFolder.Text = "" Then
+            MsgBox("フォルダ指定のパスは必須です。", vbExclamation, Me.Text)
+            txtFolder.Focus()
+            Exit Sub
+        End If
+
+        If lstMethod.SelectedItem = "一括インポート" Then
+            objImport = New clsImport(txtFolder.Text, "sumgroup")
+        Else
+            objImport = New clsImport(txtFolder.Text, "onegroup")
+        End If
+
+        '　グループ名設定
+        If rdbGnFolName.Checked Then
+            objImport.GroupNameMethod = "foldername"
+        ElseIf rdbGnFolName2.Checked Then
+            objImport.GroupNameMethod = "foldername-date"
+        End If
+
+        '　日付
+        objImport.GetDateInfo = rdbDateFolder.Checked
+
+        '画像の所有者設定
+        If Not g_objLogonOwner Is Nothing And rdbOwnerSet.Checked Then
+            objImport.Owner = g_objLogonOwner.OwnerId
+        End If
+        objImport.ImportedCheckFlag = chkImportedGrpCheck.Checked
+        objImport.PreviewMake = chkMakePrev.Checked
+
+        ConrolEnable(True)
+
+        ' 取込は別スレッドで行い、終わるまで経過を表示する（中断ボタンは押せる）
+        Dim thImport As New System.Threading.Thread(AddressOf objImport.import)
+        thImport.Start()
+        Do While objImport.Processing
+            lblMessage.Text = objImport.ProcInfo
+            pgb.Value = objImport.Progress
+            Application.DoEvents()
+            System.Threading.Thread.Sleep(100)
+        Loop
+
+        lblMessage.Text = objImport.ProcInfo
+        ConrolEnable(False)
+
+    End Sub
+
     ' 中断押下
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         objImport.ProcStop = True

@@ -217,6 +217,42 @@ Partial Public Class frmMain
         stbPanel4.Text = objAutoImport.ProcInfo
     End Sub
 
+    ''' <summary>
+    ''' 自動取込処理（thAutoImport で実行）。登録された取込先を保存された設定で順に取り込み、
+    ''' 経過をステータスバーの４番目のパネルに表示する。ProcStop が設定されると終了する。
+    ''' </summary>
+    Private Sub AutoImportProc()
+        Dim objList As New clsObjList
+        Dim objAutoImportList() As clsAutoImport = objList.GetAutoImportList()
+        Dim thImport As System.Threading.Thread
+
+        For i As Integer = 0 To objAutoImportList.Length - 1
+            ' Invoke はウィンドウハンドルの作成後でないと使えない
+            Do Until Me.IsHandleCreated
+                System.Threading.Thread.Sleep(100)
+            Loop
+
+            objAutoImport = New clsImport(objAutoImportList(i).ImportPath, objAutoImportList(i).ImportMethod)
+            objAutoImport.GroupNameMethod = objAutoImportList(i).GroupNameMethod
+            objAutoImport.GetDateInfo = objAutoImportList(i).GetDateFlag
+            objAutoImport.Owner = objAutoImportList(i).OwnerId
+            objAutoImport.ImportedCheckFlag = objAutoImportList(i).ImportedGrpCheck
+            objAutoImport.PreviewMake = objAutoImportList(i).PreviewMakeFlag
+
+            thImport = New System.Threading.Thread(AddressOf objAutoImport.import)
+            thImport.Start()
+            Do While thImport.IsAlive
+                Me.Invoke(New SetAutoImpInfo(AddressOf DispAutoImpInfo))
+                System.Threading.Thread.Sleep(500)
+            Loop
+            Me.Invoke(New SetAutoImpInfo(AddressOf DispAutoImpInfo))
+
+            If objAutoImport.ProcStop Then
+                Exit For
+            End If
+        Next
+    End Sub
+
 #End Region
 
 #Region " フォームの終了処理 "

@@ -417,6 +417,57 @@ Partial Public Class frmMain
     End Sub
 
     '---------------------------------------------------------------------------------------------
+    '   処理概要    画像表示処理（表示位置から５枚をピクチャーボックスに表示）
+    '   戻り値      なし
+    '---------------------------------------------------------------------------------------------
+    Private Sub DispPicBox()
+        Dim strPath As String
+        Dim blnExists As Boolean
+        g_objProcLog.write("DispPicBox", "I", "■画像表示処理開始：" & CStr(intCurrentIdx))
+
+        ' コントロールへの値の設定で変更ありとしないためのフラグ
+        blnDispPicProc = True
+        For i As Integer = 0 To picbox.Length - 1
+            blnExists = objPictureArray IsNot Nothing AndAlso intCurrentIdx + i <= objPictureArray.Length - 1
+            If blnExists Then
+                With objPictureArray(intCurrentIdx + i)
+                    label(i).Text = Path.GetFileName(.PictureId)
+                    If .TalkDate <> Nothing Then
+                        label(i).Text &= " " & CStr(.TalkDate)
+                    End If
+                    textbox(i).Text = .Comment
+                    cmbDispMethodArray(i).SelectedIndex = CInt(.DispMethod)
+                    cmbAngleArray(i).SelectedIndex = .Angle \ 90
+                    nudPrintCountArray(i).Value = .PrintCount
+                    nudPrintCountArray(i).Text = CStr(.PrintCount)
+
+                    ' プレビュー画像があればそれを表示する
+                    strPath = Application.StartupPath & "/preview/" & .PreviewId & ".jpg"
+                    If .PreviewId = "" OrElse Not File.Exists(strPath) Then
+                        strPath = .PictureId
+                    End If
+                    objPicDraw(i).SetReadPic(strPath)
+                    objPicDraw(i).Angle = .Angle
+                    objPicDraw(i).DispMethod = .DispMethod
+                End With
+                objPicDraw(i).HighSpeed = chkHighSpeed.Checked
+                objPicDraw(i).DrawPicture()
+            Else
+                objPicDraw(i).SetClearPic()
+                label(i).Text = ""
+                textbox(i).Text = ""
+            End If
+            textbox(i).Enabled = blnExists
+            cmbDispMethodArray(i).Enabled = blnExists
+            cmbAngleArray(i).Enabled = blnExists
+            nudPrintCountArray(i).Enabled = blnExists
+        Next
+        blnDispPicProc = False
+
+        Call ControlEnable()
+    End Sub
+
+    '---------------------------------------------------------------------------------------------
     '   処理概要    前起動ボタンの制御
     '   戻り値      なし
     '   修正履歴    2009/06/21 新規作成

@@ -264,6 +264,87 @@ Partial Public Class frmPdf
 
     End Sub
 
+    ' PDF出力
+    Private Sub cmdPdfOut_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim intIdx As Integer = Me.cmbPaperSize.SelectedIndex
+        Dim thPdf As System.Threading.Thread
+        Dim strOutFile As String
+
+        If Not IsNumeric(Me.txtLeft.Text) Or Not IsNumeric(Me.txtRight.Text) Or Not IsNumeric(Me.txtTop.Text) Or Not IsNumeric(Me.txtBottom.Text) Then
+            MsgBox("余白は数値で入力してください。", MsgBoxStyle.Exclamation, "エラー")
+            Exit Sub
+        End If
+        If intIdx < 0 Then
+            MsgBox("用紙サイズを選択してください。", MsgBoxStyle.Exclamation, "エラー")
+            Exit Sub
+        End If
+
+        ' 設定の保存（frmPdf_Load で読込むキー）
+        If Me.rdbOutMethPic.Checked Then
+            g_objIni.WriteIni("appset", "pdfoutmethod", "1")
+        Else
+            g_objIni.WriteIni("appset", "pdfoutmethod", "2")
+        End If
+        g_objIni.WriteIni("appset", "pdfcolnumindex", CStr(Me.cmbColNum.SelectedIndex))
+        g_objIni.WriteIni("appset", "pdftextindex", CStr(Me.cmbText.SelectedIndex))
+        g_objIni.WriteIni("appset", "pdfpapersize", CStr(Me.cmbPaperSize.SelectedItem))
+        g_objIni.WriteIni("appset", "pdftop", Me.txtTop.Text)
+        g_objIni.WriteIni("appset", "pdfbottom", Me.txtBottom.Text)
+        g_objIni.WriteIni("appset", "pdfright", Me.txtRight.Text)
+        g_objIni.WriteIni("appset", "pdfleft", Me.txtLeft.Text)
+        If Me.rdbLength.Checked Then
+            g_objIni.WriteIni("appset", "pdfpaperdirection", "1")
+        Else
+            g_objIni.WriteIni("appset", "pdfpaperdirection", "2")
+        End If
+        g_objIni.WriteIni("appset", "pdfpath", Me.txtPdfPath.Text)
+
+        objPdf = New clsPdf
+        objPdf.PictureArray = objPictureArray
+        objPdf.PicGroup = objPicGroup
+        objPdf.Colmns = CShort(Me.cmbColNum.SelectedItem)
+        objPdf.TextMethodIndex = CShort(Me.cmbText.SelectedIndex)
+        ' 用紙サイズ（mm）をポイントにする。横向きは幅と高さを入れ替える
+        If Me.rdbSide.Checked Then
+            objPdf.PdfWidth = CShort(Me.intPaperSizeYArray(intIdx) * 2.83)
+            objPdf.PdfHeight = CShort(Me.intPaperSizeXArray(intIdx) * 2.83)
+        Else
+            objPdf.PdfWidth = CShort(Me.intPaperSizeXArray(intIdx) * 2.83)
+            objPdf.PdfHeight = CShort(Me.intPaperSizeYArray(intIdx) * 2.83)
+        End If
+        objPdf.MarginTop = CShort(Me.txtTop.Text)
+        objPdf.Marginbottom = CShort(Me.txtBottom.Text)
+        objPdf.MarginLeft = CShort(Me.txtLeft.Text)
+        objPdf.MarginRight = CShort(Me.txtRight.Text)
+        objPdf.PdfOutPath = Me.txtPdfPath.Text
+
+        CtrlEnable(False)
+
+        ' 出力は別スレッドで行い、終わるまで経過を表示する（キャンセルボタンは押せる）
+        objPdf.Processing = True
+        If Me.rdbOutMethPic.Checked Then
+            thPdf = New System.Threading.Thread(AddressOf objPdf.PrntPicture)
+        Else
+            thPdf = New System.Threading.Thread(AddressOf objPdf.PrintList)
+        End If
+        thPdf.Start()
+        Do While objPdf.Processing
+            Me.lblInfo.Text = objPdf.Message
+            Application.DoEvents()
+            System.Threading.Thread.Sleep(100)
+        Loop
+
+        If objPdf.ResulrOk Then
+            strOutFile = System.IO.Path.Combine(objPdf.PdfOutPath, objPicGroup.GroupId & ".pdf")
+            System.IO.File.Copy(objPdf.PdfPath, strOutFile, True)
+            Me.lblInfo.Text = strOutFile & " に出力しました。"
+        Else
+            Me.lblInfo.Text = "PDF出力を中断しました。"
+        End If
+
+        CtrlEnable(True)
+    End Sub
+
     ' PDF出力キャンセル
     Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
         ' Cancel is enabled only after CtrlEnable(False), so objPdf must be assigned by then.
