@@ -392,10 +392,9 @@ Public Class clsPicture
         ' The file path becomes the picture ID. InsertData stores it as the key.
         strPictureId = strPath
 
-        Dim fs As New FileStream(strPictureId, FileMode.Open, FileAccess.Read)
-        ' Image.FromStream needs its stream open while the image is used, so fs is closed only
-        ' after the property items are read.
-        Dim img As Image = Image.FromStream(fs)
+        ' Loaded from the file, not a stream: libgdiplus reads the EXIF property items only then.
+        ' The image is disposed after its property items are read, which releases the file.
+        Dim img As Image = Image.FromFile(strPictureId)
 
         ' CShort throws OverflowException for an image over 32767 pixels in either direction.
         intHeight = CShort(img.Height)
@@ -436,9 +435,7 @@ Public Class clsPicture
             End If
 
         Next
-        img = Nothing
-        fs.Close()
-        fs = Nothing
+        img.Dispose()
     End Sub
     '######################################################
     '＃　新規データ挿入メソッド

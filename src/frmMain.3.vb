@@ -428,7 +428,7 @@ Partial Public Class frmMain
         ' コントロールへの値の設定で変更ありとしないためのフラグ
         blnDispPicProc = True
         For i As Integer = 0 To picbox.Length - 1
-            blnExists = objPictureArray IsNot Nothing AndAlso intCurrentIdx + i <= objPictureArray.Length - 1
+            blnExists = objPictureArray IsNot Nothing AndAlso intCurrentIdx >= 0 AndAlso intCurrentIdx + i <= objPictureArray.Length - 1
             If blnExists Then
                 With objPictureArray(intCurrentIdx + i)
                     label(i).Text = Path.GetFileName(.PictureId)
