@@ -333,6 +333,8 @@ Partial Public Class frmPdf
             Application.DoEvents()
             System.Threading.Thread.Sleep(100)
         Loop
+        ' 中断時は Processing が先に戻るため、picture.pdf を閉じ終わるまで待つ
+        thPdf.Join()
 
         If objPdf.ResulrOk Then
             strOutFile = System.IO.Path.Combine(objPdf.PdfOutPath, objPicGroup.GroupId & ".pdf")

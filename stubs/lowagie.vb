@@ -24,6 +24,8 @@ Namespace Global.com.lowagie.text
 
     Public Class Document
         Friend objDoc As Global.iTextSharp.text.Document
+        ' PdfWriter.getInstance に渡した出力先。iText と同じく close で閉じる
+        Friend objStream As IO.Stream
 
         Public Sub New(ByVal rect As Rectangle, ByVal marginLeft As Single, ByVal marginRight As Single, ByVal marginTop As Single, ByVal marginBottom As Single)
             objDoc = New Global.iTextSharp.text.Document(rect.objRect, marginLeft, marginRight, marginTop, marginBottom)
@@ -41,6 +43,7 @@ Namespace Global.com.lowagie.text
 
         Public Sub close()
             objDoc.Close()
+            If objStream IsNot Nothing Then objStream.Close()
         End Sub
 
         Public Sub newPage()
@@ -109,6 +112,7 @@ Namespace Global.com.lowagie.text.pdf
     Public Class PdfWriter
         Public Shared Function getInstance(ByVal document As Document, ByVal os As IO.Stream) As PdfWriter
             Global.iTextSharp.text.pdf.PdfWriter.GetInstance(document.objDoc, os)
+            document.objStream = os
             Return New PdfWriter
         End Function
     End Class

@@ -21,10 +21,15 @@ Module TestMain
         End If
         Dim objResult As ITestResult = objRunner.Run(New Listener, objFilter)
         objOut.WriteLine(objResult.PassCount & " passed, " & objResult.FailCount & " failed")
-        ' 残ったフォアグラウンドスレッドを待たずに終了する
-        Environment.Exit(objResult.FailCount)
+        ' 残ったスレッドも、Mono で落ちる画面のファイナライザも待たずに終了する
+        objOut.Flush()
+        _exit(objResult.FailCount)
         Return objResult.FailCount
     End Function
+
+    <Runtime.InteropServices.DllImport("libc")>
+    Private Sub _exit(ByVal intStatus As Integer)
+    End Sub
 
     ' J23 用：別プロセスで終了処理を行う。End で終わらなければ 9 を返す
     Private Function ExitScenario() As Integer

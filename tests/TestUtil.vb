@@ -10,13 +10,21 @@ Module TestUtil
     Friend Sub ResetAll()
         Dialogs.Watch()
         For Each frm As Form In objForms
-            frm.Dispose()
+            If Not frm.Visible Then Continue For
+            ' 裏の自動取込が終わってから閉じる（取込中にデータベースを消さないため）
+            Dim th As Threading.Thread = CType(GetType(frmMain).GetField("thAutoImport", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Threading.Thread)
+            Do While th.IsAlive
+                Application.DoEvents()
+            Loop
+            ' 閉じると End で終了するため隠すだけにする（破棄すると Mono では所有していた画面の後始末で落ちる）
+            frm.Hide()
         Next
         objForms.Clear()
         File.Delete(strDir & "/picmng2.db")
         Run("sqlite3", """" & strDir & "/picmng2.db"" "".read " & strDir & "/picmng2.sql""")
         File.Copy(strDir & "/picmng.ini.org", strDir & "/picmng.ini", True)
-        For Each strSub As String In {"preview", "pdf", "pdfwork", "pics"}
+        File.Delete(strDir & "/log/picmngproc.log")
+        For Each strSub As String In {"preview", "pdf", "pdfwork", "pics", "import"}
             If Directory.Exists(strDir & "/" & strSub) Then Directory.Delete(strDir & "/" & strSub, True)
         Next
         g_objIni = New clsIni(strDir & "\picmng.ini")
@@ -161,6 +169,8 @@ Module TestUtil
         End Sub
 
         Private Shared Sub objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles objTimer.Tick
+            ' 閉じた画面は次に開いたとき（既定のインスタンスの再表示）にまた処理する
+            objDone.RemoveAll(Function(x) Not x.Visible)
             For Each f As Form In Application.OpenForms
                 If f.Modal AndAlso f.Visible AndAlso Not objDone.Contains(f) Then
                     objDone.Add(f)
