@@ -309,7 +309,7 @@ Public Class frmMente
 
         If dgdGroup.SelectedCells.Count = 0 Then Exit Sub
 
-        If Not dgdGroup.CurrentRow.Cells(1).Value Is Nothing Then
+        If dgdGroup.CurrentRow.Cells(1).Value <> "" Then
             If dgdGroup.CurrentRow.Cells(1).Value.ToString().Length <> 5 Then
                 MsgBox("親グループIDの形式が不正です。", MsgBoxStyle.Exclamation, "エラー")
                 Exit Sub
@@ -440,7 +440,7 @@ Public Class frmMente
         objLists = Nothing
         objLists = New clsObjList()
         '属する写真がなくなったユーザをブランク
-        objLists.Where = "NOT EXISTS(SELECT * FROM owner WHERE owner.owner_id = picgroup.owner_id) AND picgroup.owner_id IS NOT NULL"
+        objLists.Where = "NOT EXISTS(SELECT * FROM owner WHERE owner.owner_id = pg.owner_id) AND pg.owner_id IS NOT NULL"
         aryPicGroup = objLists.GetGroupList()
 
         For i = 0 To aryPicGroup.Length - 1
@@ -506,7 +506,7 @@ Public Class frmMente
         objLists = Nothing
         objLists = New clsObjList()
         '属する写真がなくなったユーザをブランク
-        objLists.Where = "NOT EXISTS(SELECT * FROM owner WHERE owner.owner_id = picgroup.owner_id) AND picgroup.owner_id IS NOT NULL"
+        objLists.Where = "NOT EXISTS(SELECT * FROM owner WHERE owner.owner_id = pg.owner_id) AND pg.owner_id IS NOT NULL"
         aryPicGroup = objLists.GetGroupList()
 
         For i = 0 To aryPicGroup.Length - 1

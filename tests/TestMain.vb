@@ -6,13 +6,16 @@ Imports NUnit.Framework.Internal
 Module TestMain
 
     ' NUnit が Console.Out を差し替えるため、元の出力先に書く
-    Private ReadOnly objOut As IO.TextWriter = Console.Out
+    Private objOut As IO.TextWriter
 
     Function Main(ByVal args() As String) As Integer
+        Console.OutputEncoding = New System.Text.UTF8Encoding(False)
+        objOut = Console.Out
         If args.Length > 0 AndAlso args(0) = "exit" Then
             Return ExitScenario()
         End If
 
+        UseFakeOpener()
         Dim objRunner As New NUnitTestAssemblyRunner(New DefaultTestAssemblyBuilder())
         objRunner.Load(GetType(TestMain).Assembly, New Dictionary(Of String, Object) From {{"NumberOfTestWorkers", 0}})
         Dim objFilter As TestFilter = TestFilter.Empty
@@ -36,7 +39,10 @@ Module TestMain
         Dim frm As frmMain = StartMain()
         SelectGroup(frm, 0)
         frm.txtGroupName.Text = "変更"
-        Using New Dialogs(Sub(f) Answer(f, DialogResult.No))
+        Using New Dialogs(Sub(f)
+                              objOut.WriteLine(TextOf(f))
+                              Answer(f, DialogResult.No)
+                          End Sub)
             frm.mnuEnd.PerformClick()
         End Using
         Console.WriteLine("still running")

@@ -24,6 +24,7 @@ Module TestUtil
         Run("sqlite3", """" & strDir & "/picmng2.db"" "".read " & strDir & "/picmng2.sql""")
         File.Copy(strDir & "/picmng.ini.org", strDir & "/picmng.ini", True)
         File.Delete(strDir & "/log/picmngproc.log")
+        File.Delete(strOpened)
         For Each strSub As String In {"preview", "pdf", "pdfwork", "pics", "import"}
             If Directory.Exists(strDir & "/" & strSub) Then Directory.Delete(strDir & "/" & strSub, True)
         Next
@@ -48,6 +49,44 @@ Module TestUtil
         Application.DoEvents()
         objForms.Add(frm)
         Return frm
+    End Function
+
+    ' グループ一覧をグループIDの昇順にする設定
+    Friend Sub SortById()
+        g_objIni.WriteIni("appset", "sort", "0")
+        g_objIni.WriteIni("appset", "sortmethod", "0")
+    End Sub
+
+    ' ログイン画面から所有者としてログインする
+    Friend Sub LogOn(ByVal frm As frmMain, ByVal strId As String, ByVal strPassword As String)
+        Using New Dialogs(Sub(f)
+                              Dim frmLogin As frmLogon = CType(f, frmLogon)
+                              frmLogin.txtOwnerId.Text = strId
+                              frmLogin.txtPassword.Text = strPassword
+                              frmLogin.cmdLogon.PerformClick()
+                          End Sub)
+            frm.cmbLogin.PerformClick()
+        End Using
+    End Sub
+
+    ' デスクトップの開くプログラム（xdg-open）の代わりに、渡されたものを opened.txt に書くスクリプトを PATH の先頭に置く
+    Friend ReadOnly strOpened As String = strDir & "/fakebin/opened.txt"
+
+    Friend Sub UseFakeOpener()
+        Directory.CreateDirectory(strDir & "/fakebin")
+        File.WriteAllText(strDir & "/fakebin/xdg-open", "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & strOpened & """" & vbLf)
+        Run("chmod", "+x " & strDir & "/fakebin/xdg-open")
+        Environment.SetEnvironmentVariable("PATH", strDir & "/fakebin:" & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
+
+    ' 開くプログラムに渡されたもの（無ければ数秒待つ）
+    Friend Function Opened() As String
+        Dim dateLimit As Date = Now.AddSeconds(10)
+        Do Until File.Exists(strOpened) OrElse Now > dateLimit
+            Threading.Thread.Sleep(100)
+        Loop
+        Threading.Thread.Sleep(200)
+        Return If(File.Exists(strOpened), File.ReadAllText(strOpened).Trim(), "")
     End Function
 
     Friend Function ListIds(ByVal frm As frmMain) As String
@@ -130,6 +169,15 @@ Module TestUtil
         GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(objCtrl, New Object() {objMsg})
     End Sub
 
+    ' メニューやボタンを押し、開いた画面に順に答えて、その文言を返す
+    Friend Function ClickAnswering(ByVal objClick As Action, ByVal ParamArray objResults() As DialogResult) As List(Of String)
+        Dim objDialogs As New Dialogs(Array.ConvertAll(objResults, Function(r) New Action(Of Form)(Sub(f) Answer(f, r))))
+        Using objDialogs
+            objClick()
+        End Using
+        Return objDialogs.Seen
+    End Function
+
     Friend Sub Answer(ByVal f As Form, ByVal objResult As DialogResult)
         f.DialogResult = objResult
     End Sub
@@ -181,7 +229,15 @@ Module TestUtil
                         objActive.Seen.Add(TextOf(f))
                         If objActive.objHandlers.Count > 0 Then objHandler = objActive.objHandlers.Dequeue()
                     End If
-                    f.BeginInvoke(Sub() objHandler(f))
+                    f.BeginInvoke(Sub()
+                                      Try
+                                          objHandler(f)
+                                      Catch ex As Exception
+                                          ' 処理が失敗した画面も閉じ、テストを失敗させる
+                                          Unexpected.Add(ex.ToString())
+                                          Answer(f, DialogResult.Cancel)
+                                      End Try
+                                  End Sub)
                     Exit For
                 End If
             Next
