@@ -178,6 +178,19 @@ Module TestUtil
         Return objDialogs.Seen
     End Function
 
+    ' 処理中にだけ押せるボタン（キャンセル）を、押せるようになったらすぐ押す
+    Friend Sub ClickWhenEnabled(ByVal cmd As Button)
+        Dim objTimer As New Timer With {.Interval = 20}
+        AddHandler objTimer.Tick, Sub()
+                                      If Not cmd.Visible Then objTimer.Stop()
+                                      If cmd.Enabled Then
+                                          objTimer.Stop()
+                                          cmd.PerformClick()
+                                      End If
+                                  End Sub
+        objTimer.Start()
+    End Sub
+
     Friend Sub Answer(ByVal f As Form, ByVal objResult As DialogResult)
         f.DialogResult = objResult
     End Sub

@@ -95,15 +95,7 @@ Public Class TestsImport
         Dim frm As frmMain = StartMain()
         Dim strMessage As String = Import(frm, strRoot, Sub(f)
                                                              f.chkMakePrev.Checked = True
-                                                             Dim objTimer As New Timer With {.Interval = 20}
-                                                             AddHandler objTimer.Tick, Sub()
-                                                                                           If Not f.Visible Then objTimer.Stop()
-                                                                                           If f.cmdCancel.Enabled Then
-                                                                                               objTimer.Stop()
-                                                                                               f.cmdCancel.PerformClick()
-                                                                                           End If
-                                                                                       End Sub
-                                                             objTimer.Start()
+                                                             ClickWhenEnabled(f.cmdCancel)
                                                          End Sub)
         Assert.AreEqual("取込処理完了", strMessage)
         Assert.Less(PictureCount(), 30)

@@ -92,15 +92,7 @@ Public Class TestsPdfPrint
                                                    f.cmbPaperSize.SelectedIndex = -1
                                                    f.cmdPdfOut.PerformClick()
                                                    f.cmbPaperSize.SelectedItem = "A4"
-                                                   Dim objTimer As New Timer With {.Interval = 20}
-                                                   AddHandler objTimer.Tick, Sub()
-                                                                                 If Not f.Visible Then objTimer.Stop()
-                                                                                 If f.cmdCancel.Enabled Then
-                                                                                     objTimer.Stop()
-                                                                                     f.cmdCancel.PerformClick()
-                                                                                 End If
-                                                                             End Sub
-                                                   objTimer.Start()
+                                                   ClickWhenEnabled(f.cmdCancel)
                                                End Sub, Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK))
         Assert.AreEqual("PDF出力を中断しました。", strInfo)
         StringAssert.Contains("キャンセルされました。", File.ReadAllText(strDir & "/log/picmngproc.log"))
