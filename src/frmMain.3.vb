@@ -700,12 +700,7 @@ Partial Public Class frmMain
         End If
         ' The folder is opened only if it still exists. Otherwise a message is shown.
         If Directory.Exists(objCurrentGroup.Path) Then
-            ' Mono はフォルダを開くプログラム（xdg-open）に渡さないため、Unix では直接起動する
-            If Environment.OSVersion.Platform = PlatformID.Unix Then
-                Process.Start("xdg-open", """" & objCurrentGroup.Path & """")
-            Else
-                Process.Start(objCurrentGroup.Path)
-            End If
+            ShellOpen(objCurrentGroup.Path)
         Else
             MsgBox("フォルダが見つかりません", MsgBoxStyle.Information, "フォルダを開く")
         End If

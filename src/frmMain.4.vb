@@ -195,12 +195,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
         Try
-            ' Mono はファイルを開くプログラム（xdg-open）に渡さないため、Unix では直接起動する
-            If Environment.OSVersion.Platform = PlatformID.Unix Then
-                Process.Start("xdg-open", """" & Application.StartupPath + "/マニュアル.pdf""")
-            Else
-                Process.Start(Application.StartupPath + "\マニュアル.pdf")
-            End If
+            ShellOpen(Application.StartupPath + "\マニュアル.pdf")
         Catch ex As Exception
             MsgBox("ヘルプ表示エラー", MsgBoxStyle.Exclamation, "エラー")
         End Try

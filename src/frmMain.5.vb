@@ -184,6 +184,18 @@ Partial Public Class frmMain
 
     End Function
 
+    ''============================================================================================================================================
+    ''     機  能： フォルダやファイルを関連付けられたプログラムで開く
+    ''            Mono はパスを開くプログラム（xdg-open）に渡さないため、Unix では xdg-open を直接起動する
+    ''============================================================================================================================================
+    Private Sub ShellOpen(ByVal strPath As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & strPath.Replace("\", "/") & """")
+        Else
+            Process.Start(strPath)
+        End If
+    End Sub
+
 #End Region
 
     ''' <summary>
