@@ -1,5 +1,5 @@
 ''' <summary>
-''' グループ操作の入力画面。"print_count" は印刷枚数（0以上の整数）、"group_join" は結合するグループのIDを受け取る。
+''' グループ操作の入力画面。"print_count" は印刷枚数（0から100までの整数）、"group_join" は結合するグループのIDを受け取る。
 ''' OK で ResultOk を True、InputValue に入力値を設定して閉じる。
 ''' </summary>
 Public Class frmInput
@@ -35,8 +35,9 @@ Public Class frmInput
 
         Select Case strMode
             Case "print_count"
-                If Not Integer.TryParse(txtInput.Text, intCount) OrElse intCount < 0 Then
-                    MsgBox("印刷枚数は0以上の整数で入力してください。", MsgBoxStyle.Exclamation, Me.Text)
+                If Not Integer.TryParse(txtInput.Text, intCount) OrElse intCount < 0 OrElse intCount > 100 Then
+                    ' 100 はメイン画面の印刷枚数欄の上限
+                    MsgBox("印刷枚数は0から100までの整数で入力してください。", MsgBoxStyle.Exclamation, Me.Text)
                     txtInput.Focus()
                     Exit Sub
                 End If

@@ -33,11 +33,14 @@ Public Class TestsInput
     <Test>
     Public Sub J9_PrintCountGoesToEveryPictureAndIsSaved()
         Dim frm As frmMain = StartWithGroups()
-        Dim objDialogs As New Dialogs(Enter("-1", "2枚", "3"), Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK))
+        ' 150 は印刷枚数欄の上限（100）を超えるため拒否され、メイン画面に届かない
+        Dim objDialogs As New Dialogs(Enter("-1", "2枚", "150", "3"), Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK),
+                                      Sub(f) Answer(f, DialogResult.OK))
         Using objDialogs
             frm.mnuInputPrintCnt.PerformClick()
         End Using
-        Assert.AreEqual({"写真マネージャ2-印刷枚数一括指定", "印刷枚数は0以上の整数で入力してください。", "印刷枚数は0以上の整数で入力してください。"}, objDialogs.Seen)
+        Dim strRefused As String = "印刷枚数は0から100までの整数で入力してください。"
+        Assert.AreEqual({"写真マネージャ2-印刷枚数一括指定", strRefused, strRefused, strRefused}, objDialogs.Seen)
         For Each nud As NumericUpDown In {frm.nudPrintCnt1, frm.nudPrintCnt3, frm.nudPrintCnt5}
             Assert.AreEqual(3D, nud.Value)
         Next
