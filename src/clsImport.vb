@@ -109,7 +109,7 @@ Public Class clsImport
             'グループ名選択
             strFolderName = strDirs(i).Substring(strDirs(i).LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 
-            If System.IO.Directory.GetFiles(strDirs(i), "*.jpg").Length > 0 Then
+            If Array.FindAll(System.IO.Directory.GetFiles(strDirs(i)), Function(s) LCase(s).EndsWith(".jpg")).Length > 0 Then
                 ' A folder counts as imported when a picgroup row has its path; that group is
                 ' loaded instead of created, and lngMaxId is not advanced for it.
                 If CInt(db.DLookUp("picgroup", "COUNT(*)", "path='" + Replace(strDirs(i), "'", "''") + "'")) = 0 Then
@@ -119,7 +119,7 @@ Public Class clsImport
                     'グループ名を選択
                     SetGNameDate(strFolderName, strGroupName, dateGroupDate)
 
-                    If System.IO.Directory.GetFiles(strDirs(i), "*.jpg").Length > 0 Then
+                    If Array.FindAll(System.IO.Directory.GetFiles(strDirs(i)), Function(s) LCase(s).EndsWith(".jpg")).Length > 0 Then
                         'グループ作成
                         clGroup = New clsPicGroup
                         'データを入れる
@@ -146,7 +146,7 @@ Public Class clsImport
                 End If
 
                 'ファイル取得
-                strFiles = System.IO.Directory.GetFiles(strDirs(i), "*.jpg")
+                strFiles = Array.FindAll(System.IO.Directory.GetFiles(strDirs(i)), Function(s) LCase(s).EndsWith(".jpg"))
 
             End If
 
@@ -240,7 +240,7 @@ Public Class clsImport
             strFolderName = strDirs(i).Substring(strDirs(i).LastIndexOf("\") + 1)
 
             'ファイル取得
-            strFiles = System.IO.Directory.GetFiles(strDirs(i), "*.jpg")
+            strFiles = Array.FindAll(System.IO.Directory.GetFiles(strDirs(i)), Function(s) LCase(s).EndsWith(".jpg"))
 
             If CInt(db.DLookUp("picgroup", "COUNT(*)", "path='" + Replace(strDirs(i), "'", "''") + "'")) = 0 Then
                 'このフォルダはインポート作業が行われていない

@@ -37,7 +37,8 @@ Public Class TestsImport
     Public Sub J16_BulkImportMakesAGroupPerSubfolderAndAddsOnlyNewFiles()
         MakeJpeg(strRoot & "/20090614旅行/a.jpg", 640, 480, "2009:06:14 09:30:00")
         MakeJpeg(strRoot & "/20090614旅行/b.jpg", 320, 240)
-        MakeJpeg(strRoot & "/2009-07-01/c.jpg", 640, 480)
+        ' 拡張子が大文字だけのフォルダもグループになる
+        MakeJpeg(strRoot & "/2009-07-01/C.JPG", 640, 480)
         MakeJpeg(strRoot & "/top.jpg", 640, 480)
         File.SetLastWriteTime(strRoot & "/20090614旅行/b.jpg", #5/1/2010 8:00:00 AM#)
         Dim frm As frmMain = StartMain()
