@@ -795,9 +795,12 @@ Partial Public Class frmMain
         '自動取り込みクラスの停止
         '------------------------------------------------------------------------------------------------------
         If objAutoImport IsNot Nothing Then
-            ' The background import is told to stop before unused groups are removed and the
-            ' import dialog opens.
+            ' The background import is told to stop and has ended before unused groups are removed
+            ' and the import dialog opens. AutoImportProc calls Invoke, so messages keep flowing.
             objAutoImport.ProcStop = True
+            Do While thAutoImport.IsAlive
+                Application.DoEvents()
+            Loop
         End If
 
 
@@ -826,6 +829,9 @@ Partial Public Class frmMain
         ' is refused or answers No.
         If objAutoImport IsNot Nothing Then
             objAutoImport.ProcStop = True
+            Do While thAutoImport.IsAlive
+                Application.DoEvents()
+            Loop
         End If
 
         '管理者である事をチェック
