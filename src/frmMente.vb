@@ -266,7 +266,7 @@ Public Class frmMente
             aryRow(1) = aryOwner(i).OwnerName
             aryRow(2) = aryOwner(i).Password
             aryRow(3) = aryOwner(i).RootFlag
-            dgdOwner.Rows.Add(aryRow(0), aryRow(1), aryRow(2), aryRow(3))
+            dgdOwner.Rows.Add(aryRow(0), aryRow(1), aryRow(2), aryOwner(i).RootFlag)
             dgdOwner.Rows(i).Cells(0).ReadOnly = True
         Next
 
@@ -391,7 +391,7 @@ Public Class frmMente
             Exit Sub
         Else
             If dgdOwner.CurrentRow.Cells(1).Value.ToString().Length > 10 Then
-                MsgBox("名前は20文字までです。", MsgBoxStyle.OkOnly, "入力エラー")
+                MsgBox("名前は10文字までです。", MsgBoxStyle.OkOnly, "入力エラー")
                 Exit Sub
             End If
         End If

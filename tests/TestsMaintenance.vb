@@ -166,8 +166,10 @@ Public Class TestsMaintenance
         Dim frm As frmMain = StartMain()
         LogOn(frm, "admin", "admin")
         Dim strIds As String = ""
+        Dim objRootFlag As Object = Nothing
         Dim strSeen As List(Of String) = Mente(frm, Sub(f)
                                                          f.TabControl1.SelectedIndex = 1
+                                                         objRootFlag = f.dgdOwner.Rows(0).Cells(3).Value
                                                          For Each strRow As String() In {({"", "名前", "pw"}), ({"12345678901", "名前", "pw"}),
                                                                                         ({"bob", "", "pw"}), ({"bob", "ボブ", ""}), ({"bob", "ボブ", "pw"})}
                                                              Dim intRow As Integer = f.dgdOwner.Rows.Add(strRow(0), strRow(1), strRow(2), False)
@@ -189,6 +191,7 @@ Public Class TestsMaintenance
                                                          f.dgdOwner.CurrentCell = f.dgdOwner.Rows(1).Cells(0)
                                                          f.cmdOwnerDelete.PerformClick()
                                                      End Sub)
+        Assert.AreEqual(True, objRootFlag)
         Assert.AreEqual("admin,bob", strIds)
         Assert.AreEqual({"写真マネージャ - データメンテナンス", "ＩＤは必須です。", "ＩＤは10文字までです。", "名前は必須です。", "パスワードは必須です。",
                          "現在ログイン中のユーザ（所有者）は削除できません。", "未登録のユーザ（所有者）です。"}, strSeen)
