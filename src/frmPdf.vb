@@ -278,6 +278,10 @@ Partial Public Class frmPdf
             MsgBox("用紙サイズを選択してください。", MsgBoxStyle.Exclamation, "エラー")
             Exit Sub
         End If
+        If Not System.IO.Directory.Exists(Me.txtPdfPath.Text) Then
+            MsgBox("存在する出力フォルダを指定してください。", MsgBoxStyle.Exclamation, "エラー")
+            Exit Sub
+        End If
 
         ' 設定の保存（frmPdf_Load で読込むキー）
         If Me.rdbOutMethPic.Checked Then

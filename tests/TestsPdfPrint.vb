@@ -85,6 +85,8 @@ Public Class TestsPdfPrint
         Next
         Dim frm As frmMain = StartMain()
         SelectGroup(frm, 0)
+        Dim strPath As String = ""
+        Dim blnUsable As Boolean = False
         Dim strInfo As String = ExportPdf(frm, Sub(f)
                                                    f.txtTop.Text = "abc"
                                                    f.cmdPdfOut.PerformClick()
@@ -92,8 +94,14 @@ Public Class TestsPdfPrint
                                                    f.cmbPaperSize.SelectedIndex = -1
                                                    f.cmdPdfOut.PerformClick()
                                                    f.cmbPaperSize.SelectedItem = "A4"
+                                                   strPath = f.txtPdfPath.Text
+                                                   f.txtPdfPath.Text = strDir & "/none"
+                                                   f.cmdPdfOut.PerformClick()
+                                                   blnUsable = f.cmdClose.Enabled AndAlso f.cmdPdfOut.Enabled
+                                                   f.txtPdfPath.Text = strPath
                                                    ClickWhenEnabled(f.cmdCancel)
-                                               End Sub, Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK))
+                                               End Sub, Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK))
+        Assert.IsTrue(blnUsable)
         Assert.AreEqual("PDF出力を中断しました。", strInfo)
         StringAssert.Contains("キャンセルされました。", File.ReadAllText(strDir & "/log/picmngproc.log"))
         Assert.IsFalse(File.Exists(strDir & "/pdf/00002.pdf"))
