@@ -106,6 +106,8 @@ Public Class clsPrint
 
                 Try
 
+                    ' 印刷ダイアログやプレビューが残したコントローラではなく、プリンタに送るコントローラで印刷する
+                    objPrtDoc.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
                     objPrtDoc.Print()
 
                 Catch ex As Exception
@@ -119,6 +121,8 @@ Public Class clsPrint
                 '引数が"Preview"の場合は、コモンダイアログを経由して印刷プレビュー。
             ElseIf strMethod = "preview" Then
 
+                ' プレビューは自分のコントローラを使う（印刷で付けたコントローラを外しておく）
+                objPrtDoc.PrintController = New StandardPrintController
                 objPPD.Document = objPrint.objPrtDoc
                 objPPD.ShowDialog()
 
@@ -156,17 +160,22 @@ Public Class clsPrint
 
         g_objProcLog.write(strThisProcName, "I", "画像読み込み完了：" & strPrintFilePathArray(intPrintedCnt))
         '印刷可能エリア設定
+        ' PrintableArea が空（Mono では常に 0 x 0）のときは用紙サイズ（縦向き）を使う
+        Dim objArea As RectangleF = objPrtDoc.DefaultPageSettings.PrintableArea
+        If objArea.IsEmpty Then
+            objArea.Size = New SizeF(objPrtDoc.DefaultPageSettings.PaperSize.Width, objPrtDoc.DefaultPageSettings.PaperSize.Height)
+        End If
         If objPrtDoc.DefaultPageSettings.Landscape Then
 
             ' PrintableArea is always reported in portrait orientation. intImgHeight therefore
             ' holds the drawn width, and intImgWidth holds the drawn height.
-            intImgHeight = CInt(objPrtDoc.DefaultPageSettings.PrintableArea.Height)
-            intImgWidth = CInt(objPrtDoc.DefaultPageSettings.PrintableArea.Width)
+            intImgHeight = CInt(objArea.Height)
+            intImgWidth = CInt(objArea.Width)
 
         Else
 
-            intImgHeight = CInt(objPrtDoc.DefaultPageSettings.PrintableArea.Width)
-            intImgWidth = CInt(objPrtDoc.DefaultPageSettings.PrintableArea.Height)
+            intImgHeight = CInt(objArea.Width)
+            intImgWidth = CInt(objArea.Height)
 
         End If
         intImgHeight = intImgHeight - objPrtDoc.DefaultPageSettings.Margins.Left - objPrtDoc.DefaultPageSettings.Margins.Right
@@ -194,10 +203,13 @@ Public Class clsPrint
 
             datDateData = DirectCast(datePrintPicDateArray(intPrintedCnt), Date)
 
-            e.Graphics.DrawString(datDateData.ToString("yyyy.M.d"), _
-                                    New Font("Arial", intTextFontSize), _
-                                    Brushes.Red, intDate_x, intDate_Y, _
-                                    New StringFormat)
+            ' DrawString の文字は写真のあるページでは印刷されないため、同じ位置、色、大きさの文字の形を塗る
+            ' （ポイントを 1/100 インチにする）
+            Dim objFont As New Font("Arial", intTextFontSize)
+            Dim objPath As New Drawing2D.GraphicsPath
+            objPath.AddString(datDateData.ToString("yyyy.M.d"), objFont.FontFamily, objFont.Style, _
+                              objFont.SizeInPoints * 100 / 72, New Point(intDate_x, intDate_Y), New StringFormat)
+            e.Graphics.FillPath(Brushes.Red, objPath)
         End If
 
         intPrintedCnt += 1

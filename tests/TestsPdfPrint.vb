@@ -1,5 +1,3 @@
-Imports System.Drawing.Printing
-
 ' J14 印刷、J15 PDF出力
 <TestFixture>
 Public Class TestsPdfPrint
@@ -107,10 +105,25 @@ Public Class TestsPdfPrint
         Assert.IsFalse(File.Exists(strDir & "/pdf/00002.pdf"))
     End Sub
 
+    ' 印刷したページはプリンタの代替（cups-pdf）が ~/PDF に PDF で出す。dateStart の後に書かれ、pdfinfo で読めるものを待つ
+    Private Function PrintedPdf(ByVal dateStart As Date) As String
+        Dim strPdfDir As String = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & "/PDF"
+        Dim dateLimit As Date = Now.AddSeconds(60)
+        Do Until Now > dateLimit
+            If Directory.Exists(strPdfDir) Then
+                For Each strFile As String In Directory.GetFiles(strPdfDir, "*.pdf")
+                    If File.GetLastWriteTime(strFile) >= dateStart AndAlso Poppler("pdfinfo", strFile).Contains("Pages:") Then Return strFile
+                Next
+            End If
+            Threading.Thread.Sleep(500)
+        Loop
+        Return ""
+    End Function
+
     <Test>
     Public Sub J14_PrintListsPrinterPaperSizesAndPrintsOnePagePerCopy()
         Dim frm As frmMain = StartWithGroup()
-        Dim objController As New PreviewPrintController
+        Dim dateStart As Date = Now.AddSeconds(-1)
         Dim intSizes As Integer
         Dim objDialogs As New Dialogs(Sub(f)
                                           Dim frmPrt As frmPrint = CType(f, frmPrint)
@@ -118,7 +131,7 @@ Public Class TestsPdfPrint
                                           frmPrt.txtLeft.Text = "abc"
                                           frmPrt.cmdPreview.PerformClick()
                                           frmPrt.txtLeft.Text = "0"
-                                          objPrint.PrtDoc.PrintController = objController
+                                          frmPrt.cmbDate.SelectedIndex = 1
                                           frmPrt.cmdPrint.PerformClick()
                                           frmPrt.cmdClose.PerformClick()
                                       End Sub,
@@ -128,7 +141,15 @@ Public Class TestsPdfPrint
         End Using
         Assert.Greater(intSizes, 10)
         Assert.AreEqual("余白は数値で入力してください。", objDialogs.Seen(1))
-        Assert.AreEqual(3, objController.GetPreviewPageInfo().Length)
+        ' 撮影日を入れた印刷は、印刷枚数 2、0、1 の 3 ページで、どのページも横向きの用紙の右寄りまで写真がある
+        Dim strFile As String = PrintedPdf(dateStart)
+        StringAssert.IsMatch("Pages: +3\n", Poppler("pdfinfo", strFile))
+        Poppler("pdftoppm", "-r 10 -png """ & strFile & """ " & strDir & "/page")
+        For i As Integer = 1 To 3
+            Using bm As New Bitmap(strDir & "/page-" & i & ".png")
+                Assert.AreNotEqual(Color.White.ToArgb(), bm.GetPixel(bm.Width * 9 \ 10, bm.Height \ 2).ToArgb(), "page " & i)
+            End Using
+        Next
     End Sub
 
 End Class
