@@ -106,6 +106,9 @@ Public Class clsImport
         Dim blnOverlapGrp As Boolean
 
         For i = 0 To strDirs.Length - 1
+            ' JPEG の無いフォルダで前のフォルダのグループとファイルを使わない
+            clGroup = Nothing
+            strFiles = Nothing
             'グループ名選択
             strFolderName = strDirs(i).Substring(strDirs(i).LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 

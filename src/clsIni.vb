@@ -99,9 +99,9 @@ Public Class clsIni
             ' Get Search Data
             f_aryBuf = f_strLine.Split(New Char() {"="c})
 
-            ' Data Match?
+            ' Data Match? (the value is everything after the first "=", empty when there is none)
             If f_aryBuf(0) = strKoumoku Then
-                Return f_aryBuf(1)
+                Return Mid(f_strLine, strKoumoku.Length + 2)
             End If
 
             ' Next Search

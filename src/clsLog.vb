@@ -29,9 +29,10 @@ Public Class clsLog
 
         Try
 
-            Dim objLog As New System.IO.StreamWriter(strFilePathName, True)
-            objLog.Write(Now.ToString("yyyy/MM/dd HH:mm:ss") & "," & strModuleName & "," & strMesKind & "," & strMes & vbNewLine)
-            objLog.Close()
+            ' 書き込みに失敗してもファイルは閉じる
+            Using objLog As New System.IO.StreamWriter(strFilePathName, True)
+                objLog.Write(Now.ToString("yyyy/MM/dd HH:mm:ss") & "," & strModuleName & "," & strMesKind & "," & strMes & vbNewLine)
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "ログ書き込みエラー")
@@ -48,7 +49,8 @@ Public Class clsLog
 
         Dim strOLDFile As String = strFilePathName & ".old"
 
-        If objFInfo.Length > 1024 * 1024 Then
+        ' 書き込めずにファイルが無いときは切り替えない
+        If objFInfo.Exists AndAlso objFInfo.Length > 1024 * 1024 Then
             If System.IO.File.Exists(strOLDFile) Then
                 System.IO.File.Delete(strOLDFile)
             End If

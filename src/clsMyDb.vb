@@ -90,24 +90,28 @@ Public Class clsMyDb
         cn.ConnectionString = strConnectionString
         ' 接続開始
         cn.Open()
-        With cmd
-            ' コマンドオブジェクト設定
-            cmd = cn.CreateCommand
-            ' SQLコマンド設定
-            cmd.CommandText = "SELECT " & strCol & _
-                              " FROM " & strTable & _
-                              " " & strWhere
-            ' DataReader取得
-            dr = cmd.ExecuteReader
-            If dr.Read() Then
-                ' 戻り値
-                retValue = dr(0)
-            End If
-            ' DataReader解放
-            dr.Close()
-        End With
-        ' コネクション解放
-        cn.Close()
+        ' 問合せに失敗しても接続は閉じる（次の Open のため）
+        Try
+            With cmd
+                ' コマンドオブジェクト設定
+                cmd = cn.CreateCommand
+                ' SQLコマンド設定
+                cmd.CommandText = "SELECT " & strCol & _
+                                  " FROM " & strTable & _
+                                  " " & strWhere
+                ' DataReader取得
+                dr = cmd.ExecuteReader
+                If dr.Read() Then
+                    ' 戻り値
+                    retValue = dr(0)
+                End If
+                ' DataReader解放
+                dr.Close()
+            End With
+        Finally
+            ' コネクション解放
+            cn.Close()
+        End Try
 
         Return retValue
 

@@ -6,6 +6,9 @@ Public Class clsObjList
 
     Public Function GetGroupList() As clsPicGroup()
 
+        ' 条件と並び順は呼び出しごとに組み立てる（Where と Sort はそのまま残す）
+        Dim strWhere As String = Me.strWhere
+        Dim strSort As String = Me.strSort
         Dim objMyDb As New clsMyDb(g_strConStr)
         Dim objDr As OleDbDataReader
         Dim i As Long
@@ -38,6 +41,9 @@ Public Class clsObjList
 
     Public Function GetOwnerList() As clsOwner()
 
+        ' 条件と並び順は呼び出しごとに組み立てる（Where と Sort はそのまま残す）
+        Dim strWhere As String = Me.strWhere
+        Dim strSort As String = Me.strSort
         Dim objMyDb As New clsMyDb(g_strConStr)
         Dim objDr As OleDbDataReader
         Dim i As Long
@@ -71,6 +77,9 @@ Public Class clsObjList
 
     Public Function GetAutoImportList() As clsAutoImport()
 
+        ' 条件と並び順は呼び出しごとに組み立てる（Where と Sort はそのまま残す）
+        Dim strWhere As String = Me.strWhere
+        Dim strSort As String = Me.strSort
         Dim objMyDb As New clsMyDb(g_strConStr)
         Dim objDr As OleDbDataReader
         Dim i As Long

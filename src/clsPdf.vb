@@ -52,10 +52,12 @@ Public Class clsPdf
             g_objProcLog.write("PrntPicture", "I", "サイズX=" & intImageWidth & "　サイズY=" & intImageHeight)
             MakeWorkArrayPicture(intImageWidth, intImageHeight)
             ' A cancel during work file creation still yields a PDF holding only the 処理中断
-            ' paragraph. Processing was already reset inside MakeWorkArrayPicture.
+            ' paragraph. Processing is reset here too, since the cancel may come after
+            ' MakeWorkArrayPicture last checked it.
             If Me.blnCancel Then
                 pdf.add(New com.lowagie.text.Paragraph("処理中断"))
                 pdf.close()
+                blnProcessing = False
                 Exit Sub
             End If
             intPrintedCount = 0
@@ -168,6 +170,7 @@ Public Class clsPdf
             If Me.blnCancel Then
                 pdf.add(New com.lowagie.text.Paragraph("処理中断"))
                 pdf.close()
+                blnProcessing = False
                 Exit Sub
             End If
             intPrintedCount = 0
@@ -210,7 +213,7 @@ Public Class clsPdf
                     ' in a row line up.
                     pdfPrintTable.setFixedHeight(psCell.height() + ptCell.height())
                     lt.addCell(pdfPrintTable)
-                    g_objProcLog.write("PrintList", "I", "画像パス=" & objPictureArray(i).PictureId)
+                    g_objProcLog.write("PrintList", "I", "画像パス=" & strPictureWorkArray(i, 0))
                     img = Nothing
                     intPrintedCount += 1
                     strMessage = "PDF作成中・・・" & intPrintedCount
@@ -299,26 +302,31 @@ Public Class clsPdf
             Next
         End If
         g_objProcLog.write("MakeWorkArrayPicture", "I", "作業用ディレクトリ内ファイル削除")
-        ReDim Preserve strPictureWorkArray(intPrintPicRecordCount - 1, 2)
+        ReDim strPictureWorkArray(intPrintPicRecordCount - 1, 2)
         intMakedWorkPicCount = 0
         For j = 0 To objPictureArray.Length - 1
             If objPictureArray(j).PrintCount > 0 Then
                 ' The file name is the four-digit source index, so picture 7 becomes 0007.jpg.
                 strWorkFileName = Right("0000" & j, 4) & ".jpg"
                 fis = New FileStream(objPictureArray(j).PictureId, FileMode.Open, FileAccess.Read)
-                g_objProcLog.write("MakeWorkArrayPicture", "I", "画像ファイル読み込み完了:" & objPictureArray(j).PictureId)
-                img = Image.FromStream(fis, False, False)
-                g_objProcLog.write("MakeWorkArrayPicture", "I", "画像イメージ取得完了")
-                ' Width and height are forced to the target size, so a picture whose ratio differs
-                ' is stretched. The same size is used again by scaleAbsolute in both callers.
-                plB = New Bitmap(img, p_intPictureWidth, p_intPictureHeight)
-                g_objProcLog.write("MakeWorkArrayPicture", "I", "画像イメージ（サイズ変更後）取得完了")
-                plB.Save(strPdfWorkPath & "/" & strWorkFileName, System.Drawing.Imaging.ImageFormat.Jpeg)
-                ' The image, bitmap and stream are released before the next file is opened, so no
-                ' source file stays open across iterations.
-                img.Dispose()
-                plB.Dispose()
-                fis.Close()
+                img = Nothing
+                plB = Nothing
+                Try
+                    g_objProcLog.write("MakeWorkArrayPicture", "I", "画像ファイル読み込み完了:" & objPictureArray(j).PictureId)
+                    img = Image.FromStream(fis, False, False)
+                    g_objProcLog.write("MakeWorkArrayPicture", "I", "画像イメージ取得完了")
+                    ' Width and height are forced to the target size, so a picture whose ratio differs
+                    ' is stretched. The same size is used again by scaleAbsolute in both callers.
+                    plB = New Bitmap(img, p_intPictureWidth, p_intPictureHeight)
+                    g_objProcLog.write("MakeWorkArrayPicture", "I", "画像イメージ（サイズ変更後）取得完了")
+                    plB.Save(strPdfWorkPath & "/" & strWorkFileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Finally
+                    ' The image, bitmap and stream are released before the next file is opened, also
+                    ' when reading or saving fails, so no source file stays open.
+                    If Not img Is Nothing Then img.Dispose()
+                    If Not plB Is Nothing Then plB.Dispose()
+                    fis.Close()
+                End Try
                 strPictureWorkArray(intMakedWorkPicCount, 0) = strPdfWorkPath & "/" & strWorkFileName
                 strPictureWorkArray(intMakedWorkPicCount, 1) = objPictureArray(j).PrintCount
                 ' TextMethodIndex 1 captions with the picture comment and 2 with PictureId. Any

@@ -194,27 +194,38 @@ Public Class clsPicDraw
                 blnOpen = True
                 fis = New FileStream(strId, FileMode.Open, FileAccess.Read)
                 objLog.write(strProc, "I", "画像ファイル読み込み完了:" & strId)
-                Dim iPic As Image
-                iPic = System.Drawing.Image.FromStream(fis, _
-                    False, False)
-                objLog.write(strProc, "I", "画像イメージ取得完了:" & strId)
-                ' Both branches scale before rotating, so PictureWidth and PictureHeight refer to
-                ' the unrotated file.
-                If blnHighSpeed Then
-                    bm = CType(iPic.GetThumbnailImage(intPictureWidth, intPictureHeight, _
-                        AddressOf dummy, IntPtr.Zero), Bitmap)
-                Else
-                    bm = New Bitmap(iPic, _
-                        intPictureWidth, intPictureHeight)
-                End If
-                objLog.write(strProc, "I", "画像イメージ（サイズ変更後）取得完了:" & strId)
-                'ビットマップのキャプチャを解放
-                iPic.Dispose()
+                Dim iPic As Image = Nothing
+                Try
+                    iPic = System.Drawing.Image.FromStream(fis, _
+                        False, False)
+                    objLog.write(strProc, "I", "画像イメージ取得完了:" & strId)
+                    ' Both branches scale before rotating, so PictureWidth and PictureHeight refer to
+                    ' the unrotated file.
+                    If blnHighSpeed Then
+                        bm = CType(iPic.GetThumbnailImage(intPictureWidth, intPictureHeight, _
+                            AddressOf dummy, IntPtr.Zero), Bitmap)
+                    Else
+                        bm = New Bitmap(iPic, _
+                            intPictureWidth, intPictureHeight)
+                    End If
+                    objLog.write(strProc, "I", "画像イメージ（サイズ変更後）取得完了:" & strId)
+                Catch
+                    ' 読み込みに失敗したらファイルを閉じる
+                    fis.Close()
+                    Throw
+                Finally
+                    'ビットマップのキャプチャを解放
+                    If Not iPic Is Nothing Then iPic.Dispose()
+                End Try
             Else
+                ' ファイルが無いときはエラー画像を表示する（bm として Dispose で解放する）
                 Dim asm As System.Reflection.Assembly = _
                     System.Reflection.Assembly.GetExecutingAssembly()
-                errbm = New Bitmap(System.Drawing.Image.FromStream(asm.GetManifestResourceStream( _
-                    "picmng.errorpic.bmp")), PicBox.Width, PicBox.Width)
+                Using objErrStream As Stream = asm.GetManifestResourceStream("picmng.errorpic.bmp"), _
+                      objErrImage As Image = System.Drawing.Image.FromStream(objErrStream)
+                    errbm = New Bitmap(objErrImage, PicBox.Width, PicBox.Width)
+                End Using
+                bm = errbm
             End If
         End If
         '読み込み用ファイルストリームを解放
@@ -271,7 +282,8 @@ Public Class clsPicDraw
                 End Select
                 objLog.write(strProc, "I", "回転処理完了。")
             End If
-            ' フォトビットマップを読み込んだらコントロール作成
+            ' フォトビットマップを読み込んだらコントロール作成（前回の Graphics は解放する）
+            If Not g Is Nothing Then g.Dispose()
             g = PicBox.CreateGraphics
             objLog.write(strProc, "I", "Graphicsオブジェクトのインスタンス生成完了。")
             If Not (g Is Nothing) Then

@@ -428,63 +428,67 @@ Public Class clsPicGroup
         'レコード取得
         objRs = obj_db.ExecSelectAuto(strSql)
 
-        'データがある場合
-        If objRs.Read = True Then
-            ' group_id, path, parent_group_id, status, hidden_flag and private_flag are read
-            ' without a null check, so a NULL in any of them makes CStr throw.
-            strGroupId = CStr(objRs.Item("group_id"))           '画像グループＩＤ
-            strPath = CStr(objRs.Item("path"))        '物理パス
-            strParentGroupId = CStr(objRs.Item("parent_group_id"))  '親画像グループＩＤ
+        ' 読み出しに失敗してもリーダーと接続は閉じる
+        Try
+            'データがある場合
+            If objRs.Read = True Then
+                ' group_id, path, status, hidden_flag and private_flag are read without a null check,
+                ' so a NULL in any of them makes CStr throw. A blank parent_group_id, which DbDateSet
+                ' writes as NULL, becomes "".
+                strGroupId = CStr(objRs.Item("group_id"))           '画像グループＩＤ
+                strPath = CStr(objRs.Item("path"))        '物理パス
+                strParentGroupId = obj_db.Nvl(objRs.Item("parent_group_id"))  '親画像グループＩＤ
 
-            ' NULL group_name, owner_id and comment become "", and DbDateSet writes "" back as
-            ' NULL.
-            If IsDBNull(objRs.Item("group_name")) Then
-                strGroupName = "" '画像グループ名
-            Else
-                strGroupName = CStr(objRs.Item("group_name")) '画像グループ名
+                ' NULL group_name, owner_id and comment become "", and DbDateSet writes "" back as
+                ' NULL.
+                If IsDBNull(objRs.Item("group_name")) Then
+                    strGroupName = "" '画像グループ名
+                Else
+                    strGroupName = CStr(objRs.Item("group_name")) '画像グループ名
+                End If
+
+                If IsDBNull(objRs.Item("group_date")) Then
+                    dateGroupDate = Nothing '画像グループ日付
+                Else
+                    dateGroupDate = CDate(objRs.Item("group_date")) '画像グループ日付
+                End If
+
+                strStatus = CStr(objRs.Item("status"))  '状態
+
+                strHiddenFlag = CStr(objRs.Item("hidden_flag")) '隠し制御
+
+                If IsDBNull(objRs.Item("owner_id")) Then
+                    strOwnerId = "" '作成者ＩＤ
+                Else
+                    strOwnerId = CStr(objRs.Item("owner_id")) '作成者ＩＤ
+                End If
+
+                strPrivateFlag = CStr(objRs.Item("private_flag"))   'プライベート制御
+
+                If IsDBNull(objRs.Item("comment")) Then
+                    strComment = "" 'コメント
+                Else
+                    strComment = CStr(objRs.Item("comment")) 'コメント
+                End If
+
+                If IsDBNull(objRs.Item("create_date")) Then
+                    dateCreateDate = Nothing    '登録日
+                Else
+                    dateCreateDate = CDate(objRs.Item("create_date")) '登録日
+                End If
+
+                If IsDBNull(objRs.Item("update_date")) Then
+                    dateUpdateDate = Nothing    '更新日
+                Else
+                    dateUpdateDate = CDate(objRs.Item("update_date")) '更新日
+                End If
             End If
+        Finally
+            objRs.Close()
 
-            If IsDBNull(objRs.Item("group_date")) Then
-                dateGroupDate = Nothing '画像グループ日付
-            Else
-                dateGroupDate = CDate(objRs.Item("group_date")) '画像グループ日付
-            End If
-
-            strStatus = CStr(objRs.Item("status"))  '状態
-
-            strHiddenFlag = CStr(objRs.Item("hidden_flag")) '隠し制御
-
-            If IsDBNull(objRs.Item("owner_id")) Then
-                strOwnerId = "" '作成者ＩＤ
-            Else
-                strOwnerId = CStr(objRs.Item("owner_id")) '作成者ＩＤ
-            End If
-
-            strPrivateFlag = CStr(objRs.Item("private_flag"))   'プライベート制御
-
-            If IsDBNull(objRs.Item("comment")) Then
-                strComment = "" 'コメント
-            Else
-                strComment = CStr(objRs.Item("comment")) 'コメント
-            End If
-
-            If IsDBNull(objRs.Item("create_date")) Then
-                dateCreateDate = Nothing    '登録日
-            Else
-                dateCreateDate = CDate(objRs.Item("create_date")) '登録日
-            End If
-
-            If IsDBNull(objRs.Item("update_date")) Then
-                dateUpdateDate = Nothing    '更新日
-            Else
-                dateUpdateDate = CDate(objRs.Item("update_date")) '更新日
-            End If
-        End If
-
-        objRs.Close()
-
-        'データベースCLOSE
-        obj_db.CloseDb()
+            'データベースCLOSE
+            obj_db.CloseDb()
+        End Try
     End Sub
 
     '######################################################
@@ -690,7 +694,7 @@ Public Class clsPicGroup
             strInsGroupDate = "NULL"
         Else
             '数字以外
-            strInsGroupDate = "#" + CStr(dateGroupDate) + "#"
+            strInsGroupDate = "#" + dateGroupDate.ToString("yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#"
         End If
 
         '******************************************************
@@ -756,7 +760,7 @@ Public Class clsPicGroup
             strInsCreateDate = "NULL"
         Else
             '通常
-            strInsCreateDate = "#" + CStr(dateCreateDate) + "#"
+            strInsCreateDate = "#" + dateCreateDate.ToString("yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#"
         End If
 
         '******************************************************
@@ -767,7 +771,7 @@ Public Class clsPicGroup
             strInsUpdateDate = "NULL"
         Else
             '通常
-            strInsUpdateDate = "#" + CStr(dateUpdateDate) + "#"
+            strInsUpdateDate = "#" + dateUpdateDate.ToString("yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#"
         End If
     End Sub
 

@@ -323,45 +323,52 @@ Public Class clsPicture
                                              "status ," + _
                                              "comment, group_id FROM picture WHERE picture_id='" + Replace(strPicId, "'", "''") + "'")
         ' Replace above doubles each single quote so the ID stays inside its quoted literal.
-        If (objDR.Read = True) Then
-            ' preview_id and comment may be NULL and become "". DbDataSet writes "" back as NULL,
-            ' so NULL survives a load and save.
-            If IsDBNull(objDR("preview_id")) Then
-                strPreviewId = ""
-            Else
-                strPreviewId = CStr(objDR("preview_id"))
+        ' 読み出しに失敗してもリーダーと接続は閉じる
+        Try
+            If (objDR.Read = True) Then
+                ' preview_id and comment may be NULL and become "". DbDataSet writes "" back as NULL,
+                ' so NULL survives a load and save.
+                If IsDBNull(objDR("preview_id")) Then
+                    strPreviewId = ""
+                Else
+                    strPreviewId = CStr(objDR("preview_id"))
+                End If
+                ' width, height, angle, disp_method and print_count are converted without a null
+                ' check, so a NULL in any of them makes the conversion throw. CShort also throws above
+                ' 32767.
+                intWidth = CShort(CInt(objDR("width")))
+                intHeight = CShort(CInt(objDR("height")))
+                If IsDBNull(objDR("modify_date_time")) Then
+                    ' Nothing for a Date is DateTime.MinValue. DbDataSet compares against that same
+                    ' value and writes NULL, so a NULL date round-trips.
+                    dateModify = Nothing
+                Else
+                    dateModify = CDate(objDR("modify_date_time"))
+                End If
+                If IsDBNull(objDR("talk_date_time")) Then
+                    dateTalk = Nothing
+                Else
+                    dateTalk = CDate(objDR("talk_date_time"))
+                End If
+                intAngle = CShort(CInt(objDR("angle")))
+                strDispMethod = CStr(objDR("disp_method"))
+                intPrintCount = CInt(objDR("print_count"))
+                If IsDBNull(objDR("comment")) Then
+                    strComment = ""
+                Else
+                    strComment = CStr(objDR("comment"))
+                End If
+                ' status and group_id may be NULL and become "" (DbDataSet writes a blank group as
+                ' NULL), so a loaded picture keeps both on its next save.
+                strStatus = obj_db.Nvl(objDR("status"))
+                strGroupId = obj_db.Nvl(objDR("group_id"))
             End If
-            ' width, height, angle, disp_method, print_count and group_id are converted without a
-            ' null check, so a NULL in any of them makes the conversion throw. CShort also throws
-            ' above 32767.
-            intWidth = CShort(CInt(objDR("width")))
-            intHeight = CShort(CInt(objDR("height")))
-            If IsDBNull(objDR("modify_date_time")) Then
-                ' Nothing for a Date is DateTime.MinValue. DbDataSet compares against that same
-                ' value and writes NULL, so a NULL date round-trips.
-                dateModify = Nothing
-            Else
-                dateModify = CDate(objDR("modify_date_time"))
-            End If
-            If IsDBNull(objDR("talk_date_time")) Then
-                dateTalk = Nothing
-            Else
-                dateTalk = CDate(objDR("talk_date_time"))
-            End If
-            intAngle = CShort(CInt(objDR("angle")))
-            strDispMethod = CStr(objDR("disp_method"))
-            intPrintCount = CInt(objDR("print_count"))
-            If IsDBNull(objDR("comment")) Then
-                strComment = ""
-            Else
-                strComment = CStr(objDR("comment"))
-            End If
-            strGroupId = CStr(objDR("group_id"))
-        End If
-        objDR.Close()
+        Finally
+            objDR.Close()
 
-        'データベースを閉じる
-        obj_db.CloseDb()
+            'データベースを閉じる
+            obj_db.CloseDb()
+        End Try
 
     End Sub
     ''' <summary>
@@ -393,49 +400,49 @@ Public Class clsPicture
         strPictureId = strPath
 
         ' Loaded from the file, not a stream: libgdiplus reads the EXIF property items only then.
-        ' The image is disposed after its property items are read, which releases the file.
-        Dim img As Image = Image.FromFile(strPictureId)
+        ' The image is disposed at End Using, also when reading it fails, which releases the file.
+        Using img As Image = Image.FromFile(strPictureId)
 
-        ' CShort throws OverflowException for an image over 32767 pixels in either direction.
-        intHeight = CShort(img.Height)
-        intWidth = CShort(img.Width)
-        Try
-            ' If the file time cannot be read, the modify date stays Nothing and is saved as NULL.
-            dateModify = New FileInfo(strPictureId).LastWriteTime
-        Catch e As System.Exception
-            dateModify = Nothing
-        End Try
-        '取得した画像の情報を代入
-        Dim itemPic As PropertyItem
-        Dim strTalk As String
-        For Each itemPic In img.PropertyItems
-            ' EXIF tag 0x9003 is DateTimeOriginal and type 2 is ASCII text, in the form
-            ' "YYYY:MM:DD HH:MM:SS". Other tags are ignored.
-            If itemPic.Id = &H9003 And itemPic.Type = &H2 Then
+            ' CShort throws OverflowException for an image over 32767 pixels in either direction.
+            intHeight = CShort(img.Height)
+            intWidth = CShort(img.Width)
+            Try
+                ' If the file time cannot be read, the modify date stays Nothing and is saved as NULL.
+                dateModify = New FileInfo(strPictureId).LastWriteTime
+            Catch e As System.Exception
+                dateModify = Nothing
+            End Try
+            '取得した画像の情報を代入
+            Dim itemPic As PropertyItem
+            Dim strTalk As String
+            For Each itemPic In img.PropertyItems
+                ' EXIF tag 0x9003 is DateTimeOriginal and type 2 is ASCII text, in the form
+                ' "YYYY:MM:DD HH:MM:SS". Other tags are ignored.
+                If itemPic.Id = &H9003 And itemPic.Type = &H2 Then
 
-                strTalk = System.Text.Encoding.ASCII.GetString(itemPic.Value)
-                ' The ASCII value ends in a null terminator, which would keep IsDate from
-                ' accepting the text.
-                strTalk = strTalk.Trim(ControlChars.NullChar)
-                ' Only the date colons at indexes 4 and 7 become slashes. "YYYY:MM:DD HH:MM:SS"
-                ' turns into "YYYY/MM/DD HH:MM:SS", and the time keeps its colons.
-                If (strTalk.Substring(4, 1) = ":") Then
-                    strTalk = strTalk.Remove(4, 1)
-                    strTalk = strTalk.Insert(4, "/")
+                    strTalk = System.Text.Encoding.ASCII.GetString(itemPic.Value)
+                    ' The ASCII value ends in a null terminator, which would keep IsDate from
+                    ' accepting the text.
+                    strTalk = strTalk.Trim(ControlChars.NullChar)
+                    ' Only the date colons at indexes 4 and 7 become slashes. "YYYY:MM:DD HH:MM:SS"
+                    ' turns into "YYYY/MM/DD HH:MM:SS", and the time keeps its colons.
+                    If (strTalk.Substring(4, 1) = ":") Then
+                        strTalk = strTalk.Remove(4, 1)
+                        strTalk = strTalk.Insert(4, "/")
+                    End If
+                    If (strTalk.Substring(7, 1) = ":") Then
+                        strTalk = strTalk.Remove(7, 1)
+                        strTalk = strTalk.Insert(7, "/")
+                    End If
+                    ' Text that still does not parse leaves dateTalk as it was, which on a new object
+                    ' is saved as NULL.
+                    If IsDate(strTalk) Then
+                        dateTalk = CDate(strTalk)
+                    End If
                 End If
-                If (strTalk.Substring(7, 1) = ":") Then
-                    strTalk = strTalk.Remove(7, 1)
-                    strTalk = strTalk.Insert(7, "/")
-                End If
-                ' Text that still does not parse leaves dateTalk as it was, which on a new object
-                ' is saved as NULL.
-                If IsDate(strTalk) Then
-                    dateTalk = CDate(strTalk)
-                End If
-            End If
 
-        Next
-        img.Dispose()
+            Next
+        End Using
     End Sub
     '######################################################
     '＃　新規データ挿入メソッド
@@ -596,13 +603,20 @@ Public Class clsPicture
         ' ratio, so pictures of other shapes are stretched.
         objPreviewImage = New Bitmap(180, 135)
         Dim g As Graphics = Graphics.FromImage(objPreviewImage)
-        g.DrawImage(System.Drawing.Image.FromStream(fs), 0, 0, 180, 135)
+        Dim objSourceImage As Image = Nothing
+        Try
+            objSourceImage = System.Drawing.Image.FromStream(fs)
+            g.DrawImage(objSourceImage, 0, 0, 180, 135)
 
-        ' The image must be saved before the Dispose calls below.
-        objPreviewImage.Save(strPreviewPath, System.Drawing.Imaging.ImageFormat.Jpeg)
-        objPreviewImage.Dispose()
-        g.Dispose()
-        fs.Close()
+            ' The image must be saved before the Dispose calls below.
+            objPreviewImage.Save(strPreviewPath, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            ' 読み込みや保存に失敗しても、元画像、ビットマップ、ファイルを解放する
+            If objSourceImage IsNot Nothing Then objSourceImage.Dispose()
+            objPreviewImage.Dispose()
+            g.Dispose()
+            fs.Close()
+        End Try
     End Sub
     '######################################################
     '＃　プライベートデータセットメソッド
@@ -646,15 +660,15 @@ Public Class clsPicture
             ' branch.
             strInsModify = "NULL"
         Else
-            ' The #...# form is a date literal. Its text comes from CStr, so it follows the
-            ' current culture's date format.
-            strInsModify = "#" + CStr(dateModify) + "#"
+            ' The #...# form is a date literal, written year first whatever the culture, so the
+            ' database never reads the day as the month.
+            strInsModify = "#" + dateModify.ToString("yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#"
         End If
         '撮影日時
         If dateTalk = Nothing Then
             strInsTalk = "NULL"
         Else
-            strInsTalk = "#" + CStr(dateTalk) + "#"
+            strInsTalk = "#" + dateTalk.ToString("yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#"
         End If
 
         '表示位相

@@ -130,6 +130,9 @@ Public Class clsPrint
 
         End If
 
+        ' 印刷プレビュー画面は呼び出しごとに作るため、ここで解放する
+        objPPD.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -154,81 +157,85 @@ Public Class clsPrint
 
         msFrame = New FileStream(strPrintFilePathArray(intPrintedCnt), FileMode.Open, FileAccess.Read)
 
-        ' GDI+ needs the stream open for as long as the image is used, so the stream is closed
-        ' only after the image is disposed.
-        imgTrgt = Image.FromStream(msFrame, False, False)
+        ' 描画に失敗しても画像とファイルは閉じる
+        Try
+            ' GDI+ needs the stream open for as long as the image is used, so the stream is closed
+            ' only after the image is disposed.
+            imgTrgt = Image.FromStream(msFrame, False, False)
 
-        g_objProcLog.write(strThisProcName, "I", "画像読み込み完了：" & strPrintFilePathArray(intPrintedCnt))
-        '印刷可能エリア設定
-        ' PrintableArea が空（Mono では常に 0 x 0）のときは用紙サイズ（縦向き）を使う
-        Dim objArea As RectangleF = objPrtDoc.DefaultPageSettings.PrintableArea
-        If objArea.IsEmpty Then
-            objArea.Size = New SizeF(objPrtDoc.DefaultPageSettings.PaperSize.Width, objPrtDoc.DefaultPageSettings.PaperSize.Height)
-        End If
-        If objPrtDoc.DefaultPageSettings.Landscape Then
+            g_objProcLog.write(strThisProcName, "I", "画像読み込み完了：" & strPrintFilePathArray(intPrintedCnt))
+            '印刷可能エリア設定
+            ' PrintableArea が空（Mono では常に 0 x 0）のときは用紙サイズ（縦向き）を使う
+            Dim objArea As RectangleF = objPrtDoc.DefaultPageSettings.PrintableArea
+            If objArea.IsEmpty Then
+                objArea.Size = New SizeF(objPrtDoc.DefaultPageSettings.PaperSize.Width, objPrtDoc.DefaultPageSettings.PaperSize.Height)
+            End If
+            If objPrtDoc.DefaultPageSettings.Landscape Then
 
-            ' PrintableArea is always reported in portrait orientation. intImgHeight therefore
-            ' holds the drawn width, and intImgWidth holds the drawn height.
-            intImgHeight = CInt(objArea.Height)
-            intImgWidth = CInt(objArea.Width)
+                ' PrintableArea is always reported in portrait orientation. intImgHeight therefore
+                ' holds the drawn width, and intImgWidth holds the drawn height.
+                intImgHeight = CInt(objArea.Height)
+                intImgWidth = CInt(objArea.Width)
 
-        Else
+            Else
 
-            intImgHeight = CInt(objArea.Width)
-            intImgWidth = CInt(objArea.Height)
+                intImgHeight = CInt(objArea.Width)
+                intImgWidth = CInt(objArea.Height)
 
-        End If
-        intImgHeight = intImgHeight - objPrtDoc.DefaultPageSettings.Margins.Left - objPrtDoc.DefaultPageSettings.Margins.Right
-        intImgWidth = intImgWidth - objPrtDoc.DefaultPageSettings.Margins.Top - objPrtDoc.DefaultPageSettings.Margins.Bottom
+            End If
+            intImgHeight = intImgHeight - objPrtDoc.DefaultPageSettings.Margins.Left - objPrtDoc.DefaultPageSettings.Margins.Right
+            intImgWidth = intImgWidth - objPrtDoc.DefaultPageSettings.Margins.Top - objPrtDoc.DefaultPageSettings.Margins.Bottom
 
-        g_objProcLog.write(strThisProcName, "I", "余白LFFT:" & objPrtDoc.DefaultPageSettings.Margins.Left & " , TOP:" & objPrtDoc.DefaultPageSettings.Margins.Top _
-                                          & " , RIGHT:" & objPrtDoc.DefaultPageSettings.Margins.Right & " , BOTTOM:" & objPrtDoc.DefaultPageSettings.Margins.Bottom)
+            g_objProcLog.write(strThisProcName, "I", "余白LFFT:" & objPrtDoc.DefaultPageSettings.Margins.Left & " , TOP:" & objPrtDoc.DefaultPageSettings.Margins.Top _
+                                              & " , RIGHT:" & objPrtDoc.DefaultPageSettings.Margins.Right & " , BOTTOM:" & objPrtDoc.DefaultPageSettings.Margins.Bottom)
 
-        g_objProcLog.write(strThisProcName, "I", "印刷可能エリア：" & intImgHeight & " X " & intImgWidth)
+            g_objProcLog.write(strThisProcName, "I", "印刷可能エリア：" & intImgHeight & " X " & intImgWidth)
 
-        ' The photo is stretched to fill the area, so its aspect ratio is not kept.
-        e.Graphics.DrawImage(imgTrgt, _
-                                objPrtDoc.DefaultPageSettings.Margins.Left, _
-                                objPrtDoc.DefaultPageSettings.Margins.Top, _
-                                intImgHeight, _
-                                intImgWidth)
+            ' The photo is stretched to fill the area, so its aspect ratio is not kept.
+            e.Graphics.DrawImage(imgTrgt, _
+                                    objPrtDoc.DefaultPageSettings.Margins.Left, _
+                                    objPrtDoc.DefaultPageSettings.Margins.Top, _
+                                    intImgHeight, _
+                                    intImgWidth)
 
-        '日付のプリントサイズを決定する。
-        If datePrintPicDateArray(intPrintedCnt) <> Nothing Then
+            '日付のプリントサイズを決定する。
+            If datePrintPicDateArray(intPrintedCnt) <> Nothing Then
 
-            ' For a 1100 x 850 area, the date goes at x 962 and y 786, in 16-point text.
-            intDate_x = CInt(intImgHeight * 175 / 200)
-            intDate_Y = CInt(intImgWidth * 185 / 200)
-            intTextFontSize = CInt((intImgHeight + intImgWidth) * 1 / 120)
+                ' For a 1100 x 850 area, the date goes at x 962 and y 786, in 16-point text.
+                intDate_x = CInt(intImgHeight * 175 / 200)
+                intDate_Y = CInt(intImgWidth * 185 / 200)
+                intTextFontSize = CInt((intImgHeight + intImgWidth) * 1 / 120)
 
-            datDateData = DirectCast(datePrintPicDateArray(intPrintedCnt), Date)
+                datDateData = DirectCast(datePrintPicDateArray(intPrintedCnt), Date)
 
-            ' DrawString の文字は写真のあるページでは印刷されないため、同じ位置、色、大きさの文字の形を塗る
-            ' （ポイントを 1/100 インチにする）
-            Dim objFont As New Font("Arial", intTextFontSize)
-            Dim objPath As New Drawing2D.GraphicsPath
-            objPath.AddString(datDateData.ToString("yyyy.M.d"), objFont.FontFamily, objFont.Style, _
-                              objFont.SizeInPoints * 100 / 72, New Point(intDate_x, intDate_Y), New StringFormat)
-            e.Graphics.FillPath(Brushes.Red, objPath)
-        End If
+                ' DrawString の文字は写真のあるページでは印刷されないため、同じ位置、色、大きさの文字の形を塗る
+                ' （ポイントを 1/100 インチにする）
+                Dim objFont As New Font("Arial", intTextFontSize)
+                Dim objPath As New Drawing2D.GraphicsPath
+                objPath.AddString(datDateData.ToString("yyyy.M.d"), objFont.FontFamily, objFont.Style, _
+                                  objFont.SizeInPoints * 100 / 72, New Point(intDate_x, intDate_Y), New StringFormat)
+                e.Graphics.FillPath(Brushes.Red, objPath)
+            End If
 
-        intPrintedCnt += 1
+            intPrintedCnt += 1
 
-        '印刷枚数分のドキュメントイベントが終了すれば終了。
-        If intPrintedCnt >= intTotalPrintCnt Then
+            '印刷枚数分のドキュメントイベントが終了すれば終了。
+            If intPrintedCnt >= intTotalPrintCnt Then
 
-            e.HasMorePages = False
-            ' A reset here lets a preview render the pages again from the first slot.
-            intPrintedCnt = 0
+                e.HasMorePages = False
+                ' A reset here lets a preview render the pages again from the first slot.
+                intPrintedCnt = 0
 
-        Else
+            Else
 
-            e.HasMorePages = True
+                e.HasMorePages = True
 
-        End If
+            End If
 
-        imgTrgt.Dispose()
-        msFrame.Close()
+        Finally
+            If imgTrgt IsNot Nothing Then imgTrgt.Dispose()
+            msFrame.Close()
+        End Try
 
     End Sub
 

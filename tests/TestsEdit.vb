@@ -6,7 +6,9 @@ Public Class TestsEdit
     Private Function StartWithGroups() As frmMain
         AddGroup("00001", "旅行", #6/14/2009#)
         AddGroup("00002", "運動会", #10/5/2009#)
-        AddPicture("00001", "a", "コメント")
+        Dim objPic As clsPicture = AddPicture("00001", "a", "コメント")
+        objPic.Status = "1"
+        objPic.UpdateData()
         AddPicture("00002", "b")
         SortById()
         Dim frm As frmMain = StartMain()
@@ -47,6 +49,7 @@ Public Class TestsEdit
         Dim objPic As New clsPicture(strDir & "/pics/00001/a.jpg")
         Assert.AreEqual("海", objPic.Comment)
         Assert.AreEqual(3, objPic.PrintCount)
+        Assert.AreEqual("1", DbValue("picture", "status", "picture_id='" & objPic.PictureId & "'"), "写真の状態は変えない")
         Assert.AreEqual("夏の旅行", frm.lsvDateGroup.Items(0).SubItems(2).Text)
 
         frm.chkHidden.Checked = True

@@ -95,6 +95,7 @@ Public Class TestsMaintenance
         AddGroup("00002", "旅行２日目", #6/15/2009#, strParent:="00001", strStatus:="C")
         AddGroup("00003", "運動会", #10/5/2009#, "admin")
         AddGroup("00004", "花見", #4/2/2010#)
+        AddGroup("00005", "親なし", strParent:="")
         Dim frm As frmMain = StartMain()
         Dim strResults As New List(Of String)
         Dim strOwnerAfter As String = ""
@@ -123,6 +124,8 @@ Public Class TestsMaintenance
                                                          f.cmdSearch.PerformClick()
                                                          strResults.Add(GridIds(f.dgdGroup))
                                                          f.txtParentGroupId.Text = ""
+                                                         f.cmdSearch.PerformClick()
+                                                         strResults.Add(GridIds(f.dgdGroup))
                                                          f.txtGroupId.Text = "00004"
                                                          f.cmdSearch.PerformClick()
                                                          strResults.Add(GridIds(f.dgdGroup))
@@ -150,7 +153,7 @@ Public Class TestsMaintenance
                                                          CType(f.dgdGroup.EditingControl, ComboBox).SelectedItem = "admin"
                                                          strOwnerAfter = CStr(CType(f.dgdGroup.EditingControl, ComboBox).SelectedItem)
                                                      End Sub)
-        Assert.AreEqual({"2009/06/01 00001,00002,00003 件数：3", "00002", "00001,00002", "00003", "00001,00002", "00004", "0"}, strResults)
+        Assert.AreEqual({"2009/06/01 00001,00002,00003 件数：3", "00002", "00001,00002", "00003", "00001,00002", "00005,00001,00002,00003,00004", "00004", "0"}, strResults)
         Assert.AreEqual({"写真マネージャ - データメンテナンス", "日付の形式が不正です。", "親グループIDの形式が不正です。",
                          "グループ名は50文字までです。", "日付の形式が不適切です。", "ログインしているユーザのみ選択できます。"}, strSeen)
         Assert.AreEqual("", strOwnerAfter)

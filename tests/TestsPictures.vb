@@ -55,6 +55,13 @@ Public Class TestsPictures
         SelectGroup(frm, 0)
         StringAssert.StartsWith("p7.jpg", frm.lbl1.Text)
         Assert.AreEqual("1", g_objIni.ReadIni("appset", "sortpicture"))
+
+        ' ファイルの無い写真はエラー画像（白）で表示する
+        File.Delete(PicturePath(6))
+        SelectGroup(frm, 0)
+        Dim bm As New Bitmap(frm.pic2.Width, frm.pic2.Height)
+        frm.pic2.DrawToBitmap(bm, New Rectangle(0, 0, bm.Width, bm.Height))
+        Assert.AreEqual(Color.White.ToArgb(), bm.GetPixel(3, 3).ToArgb())
     End Sub
 
     <Test>

@@ -78,6 +78,12 @@ Public Class TestsRules
         Assert.AreEqual("100,148", objIni.ReadIni("papersize", "はがき"))
         Assert.AreEqual("", objIni.ReadIni("appset", "nokey"))
         Assert.AreEqual("はがき=100,148", objIni.GetGroupData("papersize"))
+
+        ' 値の中の = はそのまま、= の無い行は空
+        objIni.WriteIni("appset", "pdfpath", "/tmp/a=b")
+        Assert.AreEqual("/tmp/a=b", objIni.ReadIni("appset", "pdfpath"))
+        File.AppendAllText(strFile, "[hand]" & vbCrLf & "key" & vbCrLf)
+        Assert.AreEqual("", objIni.ReadIni("hand", "key"))
     End Sub
 
     <Test>
@@ -92,6 +98,14 @@ Public Class TestsRules
         objLog.write("test", "I", "b")
         StringAssert.EndsWith(",test,I,b" & vbNewLine, File.ReadAllText(strFile))
         Assert.Greater(New FileInfo(strFile & ".old").Length, 1024 * 1024)
+
+        ' 書けないときはメッセージだけで続ける
+        Dim objDialogs As New Dialogs(Sub(f) Answer(f, DialogResult.OK))
+        Using objDialogs
+            objLog = New clsLog(strDir & "/nolog/x.log")
+            objLog.write("test", "I", "c")
+        End Using
+        Assert.AreEqual(1, objDialogs.Seen.Count)
     End Sub
 
     <Test>
