@@ -107,10 +107,10 @@ Public Class frmImport
             objFBD.RootFolder = System.Environment.SpecialFolder.MyComputer
         Else
             objFBD.RootFolder = System.Environment.SpecialFolder.Desktop
+            'デフォルトフォルダを指定する（入力済みのフォルダが無いとき）
+            objFBD.SelectedPath = Application.StartupPath
         End If
 
-        'デフォルトフォルダを指定する
-        objFBD.SelectedPath = Application.StartupPath
         '[新しいフォルダ作成]ボタンを表示しないようにする
         objFBD.ShowNewFolderButton = False
 

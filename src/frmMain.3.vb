@@ -208,6 +208,8 @@ Partial Public Class frmMain
             strList(2) = objCriGroup(i).GroupName
 
             If (objCriGroup(i).OwnerId <> "") Then
+                ' 所有者一覧に無いIDは空欄（前の行の所有者を残さない）
+                strList(3) = ""
                 'オーナーIDを元にオーナーIDとオーナーの氏名を取得
                 If objOwnerList IsNot Nothing Then
 
@@ -533,8 +535,12 @@ Partial Public Class frmMain
 
         If objPictureArray(intIdx) IsNot Nothing Then
             If objPictureArray(intIdx).PictureId <> "" Then
-                ' PictureId is opened here as the image file path.
-                Clipboard.SetDataObject(System.Drawing.Image.FromStream(New System.IO.FileStream(objPictureArray(intIdx).PictureId, IO.FileMode.Open, IO.FileAccess.Read), True))
+                ' PictureId is opened here as the image file path. A copy goes to the clipboard, so
+                ' the file is closed again.
+                Using objFs As New System.IO.FileStream(objPictureArray(intIdx).PictureId, IO.FileMode.Open, IO.FileAccess.Read), _
+                      objImage As System.Drawing.Image = System.Drawing.Image.FromStream(objFs, True)
+                    Clipboard.SetDataObject(New Bitmap(objImage))
+                End Using
             End If
         End If
     End Sub
@@ -825,15 +831,6 @@ Partial Public Class frmMain
     '   修正履歴    2009/07/13 新規作成
     '---------------------------------------------------------------------------------------------
     Private Sub mnuAllDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAllDelete.Click
-        ' Auto import is stopped before the permission check. It stays stopped even when the user
-        ' is refused or answers No.
-        If objAutoImport IsNot Nothing Then
-            objAutoImport.ProcStop = True
-            Do While thAutoImport.IsAlive
-                Application.DoEvents()
-            Loop
-        End If
-
         '管理者である事をチェック
         If g_objLogonOwner IsNot Nothing Then
             If g_objLogonOwner.RootFlag = False Then
@@ -852,6 +849,15 @@ Partial Public Class frmMain
 
             '本当に削除するか確認(２度目)
             If MsgBox("本当によろしいですか。", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+                ' Auto import is stopped, and has ended, only once deleting is confirmed, so a
+                ' refused or cancelled initialisation leaves it running.
+                If objAutoImport IsNot Nothing Then
+                    objAutoImport.ProcStop = True
+                    Do While thAutoImport.IsAlive
+                        Application.DoEvents()
+                    Loop
+                End If
+
                 Cursor.Current = Cursors.WaitCursor
                 stbPanel3.Text = "初期化中・・・"
                 Dim objPicArr() As clsPicture

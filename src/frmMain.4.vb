@@ -445,10 +445,6 @@ Partial Public Class frmMain
         ' With no group loaded there is nothing to save, and this counts as success.
         If objCurrentGroup Is Nothing Then Return True
 
-        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-
-        stbPanel3.Text = "保存中・・・"
-
         ' An empty date is allowed and saved as Date.MinValue.
         If txtDate.Text <> "" Then
             If Not IsDate(txtDate.Text) Then
@@ -472,6 +468,11 @@ Partial Public Class frmMain
                 Return False
             End If
         Next
+
+        ' 確認を通ってから保存中を表示する（確認で戻るときに保存中のまま残さない）
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+
+        stbPanel3.Text = "保存中・・・"
 
         objCurrentGroup.GroupName = txtGroupName.Text
         objCurrentGroup.OwnerId = CStr(cmbOwner.SelectedItem)

@@ -178,9 +178,11 @@ Partial Public Class frmMain
             Return (Int(intSa / 12) & "年" & intSa Mod 12 & "ヶ月前")
         ElseIf (intSa Mod 12 > 0) And (intSa / 12 < 1) Then
             Return (intSa Mod 12 & "ヶ月前")
-        ElseIf intSa Mod 12 = 0 Then
+        ElseIf intSa Mod 12 = 0 And intSa > 0 Then
             Return (intSa \ 12 & "年前")
         End If
+        ' 未来の日付は日付なしと同じく空欄
+        Return ""
 
     End Function
 

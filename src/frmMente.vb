@@ -161,7 +161,9 @@ Public Class frmMente
         If IsNumeric(txtGroupDateFrom.Text) And txtGroupDateFrom.Text.Length = 8 Then
             txtGroupDateFrom.Text = txtGroupDateFrom.Text.Insert(4, "/")
             txtGroupDateFrom.Text = txtGroupDateFrom.Text.Insert(7, "/")
-        ElseIf IsDate(txtGroupDateFrom.Text) Then
+        End If
+        ' 8桁から直した日付も確かめる
+        If IsDate(txtGroupDateFrom.Text) Then
         ElseIf txtGroupDateFrom.Text = "" Then
         Else
             MsgBox("日付の形式が不正です。", MsgBoxStyle.Exclamation, "エラー")
@@ -171,7 +173,9 @@ Public Class frmMente
         If IsNumeric(txtGroupDateTo.Text) And txtGroupDateTo.Text.Length = 8 Then
             txtGroupDateTo.Text = txtGroupDateTo.Text.Insert(4, "/")
             txtGroupDateTo.Text = txtGroupDateTo.Text.Insert(7, "/")
-        ElseIf IsDate(txtGroupDateTo.Text) Then
+        End If
+        ' 8桁から直した日付も確かめる
+        If IsDate(txtGroupDateTo.Text) Then
         ElseIf txtGroupDateTo.Text = "" Then
         Else
             MsgBox("日付の形式が不正です。", MsgBoxStyle.Exclamation, "エラー")

@@ -111,6 +111,13 @@ Public Class frmPrint
             MsgBox("余白は数値で入力してください。", MsgBoxStyle.Exclamation, "エラー")
             Return False
         End If
+        ' Margins には 0 以上で、1/100 インチの整数にできる大きさまでしか設定できない
+        For Each strMargin As String In New String() {Me.txtLeft.Text, Me.txtRight.Text, Me.txtTop.Text, Me.txtBottom.Text}
+            If CDbl(strMargin) < 0 Or CDbl(strMargin) / 25.4 * 100 > Integer.MaxValue Then
+                MsgBox("余白は0以上の数値で入力してください。", MsgBoxStyle.Exclamation, "エラー")
+                Return False
+            End If
+        Next
 
         Dim objPaperSize As System.Drawing.Printing.PaperSize
         For Each objPaperSize In objPrint.PrtDoc.PrinterSettings.PaperSizes

@@ -52,9 +52,10 @@ Public Class frmUp
         '戻り値  : なし
         '備考    : なし 
         '=================================================================
+        ' 読み込みに失敗したときに閉じるため Try の外で宣言する
+        Dim objFs As System.IO.FileStream = Nothing
         Try
             'stream open 
-            Dim objFs As System.IO.FileStream
             Dim objNewBm As Bitmap
             Dim objGr As Graphics
             Dim intHeight As Integer
@@ -63,7 +64,8 @@ Public Class frmUp
             Dim intWorkWidth As Integer
 
 
-            If Not objNewBm Is Nothing Then objNewBm.Dispose() : objNewBm = Nothing
+            ' 前の写真のビットマップを解放する（ファイルが無い写真の上に前の写真を描かない）
+            If Not bm Is Nothing Then bm.Dispose() : bm = Nothing
             If System.IO.File.Exists(objPictureArray(intCurrentPicture).PictureId) = True Then
 
 
@@ -138,6 +140,7 @@ Public Class frmUp
                     Case 90, 270
                         objGr.DrawImage(bm, 0, 0, bm.Height, bm.Width)
                 End Select
+                objGr.Dispose()
             Else
 
 
@@ -147,17 +150,23 @@ Public Class frmUp
 
                 ' If the file does not exist, the embedded error picture is stretched over the
                 ' box.
-                objNewBm = New Bitmap(Bitmap.FromStream(objAsm.GetManifestResourceStream("picmng.errorpic.bmp")), 1024, 768)
+                Using objErrImage As Image = Bitmap.FromStream(objAsm.GetManifestResourceStream("picmng.errorpic.bmp"))
+                    objNewBm = New Bitmap(objErrImage, 1024, 768)
+                End Using
 
+                If Not picV.Image Is Nothing Then picV.Image.Dispose()
                 picV.Image = New Bitmap(1024, 768)
 
                 objGr = picV.CreateGraphics()
                 objGr.DrawImage(objNewBm, 0, 0, picV.Width, picV.Height)
 
                 objGr.Dispose()
+                objNewBm.Dispose()
 
             End If
-        Catch ex As System.DivideByZeroException
+        Catch ex As System.Exception
+            ' 壊れたファイルなど、表示できない写真はメッセージを出して続ける
+            If Not objFs Is Nothing Then objFs.Close()
             MsgBox(ex.ToString, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Error")
         End Try
 
@@ -215,10 +224,10 @@ Public Class frmUp
                 picV.Height = 720
                 g_objIni.WriteIni("appset", "upviewsize", "4")
             Case 5
-                ' Fills the form from the box's position using the form's outer Size. The anchor
-                ' keeps the box following later resizes.
-                picV.Width = Size.Width - picV.Location.X
-                picV.Height = Size.Height - picV.Location.Y
+                ' Fills the form's client area from the box's position. The anchor keeps the box
+                ' following later resizes.
+                picV.Width = ClientSize.Width - picV.Location.X
+                picV.Height = ClientSize.Height - picV.Location.Y
                 picV.Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Right Or AnchorStyles.Bottom
                 g_objIni.WriteIni("appset", "upviewsize", "5")
 
@@ -251,8 +260,12 @@ Public Class frmUp
     '備考    : 
     '=================================================================
     Private Sub mnuCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCopy.Click
-        ' Copies the full original file, not the scaled and turned view.
-        Clipboard.SetDataObject(Bitmap.FromStream(New System.IO.FileStream(objPictureArray(intCurrentPicture).PictureId, FileMode.Open, FileAccess.Read), True))
+        ' Copies the full original file, not the scaled and turned view. A copy goes to the
+        ' clipboard, so the file is closed again.
+        Using objFs As New System.IO.FileStream(objPictureArray(intCurrentPicture).PictureId, FileMode.Open, FileAccess.Read), _
+              objImage As Image = Bitmap.FromStream(objFs, True)
+            Clipboard.SetDataObject(New Bitmap(objImage))
+        End Using
 
     End Sub
     '=================================================================

@@ -159,6 +159,21 @@ Public Class TestsImport
         Assert.AreEqual("旅行", New clsPicGroup(strRoot & "/20090614旅行").GroupName)
         Assert.AreEqual(#7/1/2009#, New clsPicGroup(strRoot & "/2009-07-01").GroupDate)
         Assert.AreEqual(2, PictureCount())
+
+        ' 取込中に権限の無い初期化を選んでも、自動取込は最後まで続く
+        For i As Integer = 1 To 40
+            MakeJpeg(strRoot & "/2009-08-01/" & i & ".jpg", 640, 480)
+        Next
+        frm = StartMain()
+        Do Until PictureCount() > 2 OrElse Now > dateLimit.AddSeconds(30)
+            Application.DoEvents()
+        Loop
+        Assert.AreEqual({"管理者権限を持つユーザにログオンしてから実施してください。"}, ClickAnswering(AddressOf frm.mnuAllDelete.PerformClick, DialogResult.OK))
+        Dim th As Threading.Thread = CType(GetType(frmMain).GetField("thAutoImport", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Threading.Thread)
+        Do While th.IsAlive
+            Application.DoEvents()
+        Loop
+        Assert.AreEqual(42, PictureCount())
     End Sub
 
     <Test>

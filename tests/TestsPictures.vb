@@ -91,33 +91,54 @@ Public Class TestsPictures
         Dim frm As frmMain = StartWithGroup()
         SelectGroup(frm, 0)
         frm.cmdMoveN1.PerformClick()
+        ' p4 は壊れたファイル、p5 はファイル無し
+        File.WriteAllText(PicturePath(4), "broken")
+        File.Delete(PicturePath(5))
         Dim strFirst As String = ""
         Dim strAfter As String = ""
-        Using New Dialogs(Sub(f)
-                              Dim frmView As frmUp = CType(f, frmUp)
-                              strFirst = frmView.lblCurrent.Text
-                              frmView.hsb.Value = 5
-                              strAfter = frmView.lblCurrent.Text
-                              frmView.cmbSize.SelectedIndex = 2
-                              frmView.MenuItem1.PerformClick()
-                              frmView.Close()
-                          End Sub)
+        Dim blnMissingRed As Boolean = True
+        Dim objDialogs As New Dialogs(Sub(f)
+                                          Dim frmView As frmUp = CType(f, frmUp)
+                                          strFirst = frmView.lblCurrent.Text
+                                          frmView.hsb.Value = 4
+                                          Dim bm As New Bitmap(frmView.picV.Width, frmView.picV.Height)
+                                          frmView.picV.DrawToBitmap(bm, New Rectangle(0, 0, bm.Width, bm.Height))
+                                          blnMissingRed = IsRed(bm.GetPixel(3, 3))
+                                          frmView.hsb.Value = 3
+                                          frmView.hsb.Value = 5
+                                          strAfter = frmView.lblCurrent.Text
+                                          frmView.cmbSize.SelectedIndex = 2
+                                          frmView.MenuItem1.PerformClick()
+                                          frmView.Close()
+                                      End Sub, Sub(f) Answer(f, DialogResult.OK))
+        Using objDialogs
             Raise(frm.pic2, "OnDoubleClick")
         End Using
         Assert.AreEqual("3/7", strFirst)
+        Assert.IsFalse(blnMissingRed, "ファイルの無い写真の上に前の写真を描かない")
+        Assert.AreEqual(2, objDialogs.Seen.Count, "壊れたファイルはメッセージ")
         Assert.AreEqual("6/7", strAfter)
         Assert.AreEqual(PicturePath(6), Clipboard.GetText())
         Assert.AreEqual("3", g_objIni.ReadIni("appset", "upviewsize"))
     End Sub
 
     <Test>
-    Public Sub J7_BoxMenuCopiesThePath()
+    Public Sub J7_BoxMenuCopiesThePathAndTheImage()
         Dim frm As frmMain = StartWithGroup()
         SelectGroup(frm, 0)
         RightClick(frm.pic3)
         frm.cmnuPathCopy.PerformClick()
         Assert.AreEqual(PicturePath(3), Clipboard.GetText())
         frm.cmnu.Close()
+
+        ' 画像をコピーした後、写真のファイルを開いたままにしない
+        RightClick(frm.pic3)
+        frm.cmnuCopy.PerformClick()
+        frm.cmnu.Close()
+        Dim objInfo As New ProcessStartInfo("sh", "-c ""ls -l /proc/" & Process.GetCurrentProcess().Id & "/fd""") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using objProc As Process = Process.Start(objInfo)
+            StringAssert.DoesNotContain(PicturePath(3), objProc.StandardOutput.ReadToEnd())
+        End Using
     End Sub
 
     <Test>
