@@ -164,18 +164,25 @@ Public Class clsImport
 
                         'ファイル読み込み
                         clOriginal = New clsPicture
-                        clOriginal.GetPictureFile(strFiles(j))
+                        Try
+                            clOriginal.GetPictureFile(strFiles(j))
+                        Catch ex As Exception
+                            ' 画像として読めないファイル（壊れた JPEG など）は登録しない
+                            clOriginal = Nothing
+                        End Try
 
-                        'データを入れる
-                        clOriginal.GroupId = clGroup.GroupId
-                        clOriginal.PrintCount = 1
+                        If clOriginal IsNot Nothing Then
+                            'データを入れる
+                            clOriginal.GroupId = clGroup.GroupId
+                            clOriginal.PrintCount = 1
 
-                        '登録
-                        clOriginal.InsertData()
+                            '登録
+                            clOriginal.InsertData()
 
-                        '確認画像作成
-                        If blnPreviewMake Then
-                            clOriginal.MakePewviewPicture()
+                            '確認画像作成
+                            If blnPreviewMake Then
+                                clOriginal.MakePewviewPicture()
+                            End If
                         End If
 
                         clOriginal = Nothing

@@ -40,6 +40,8 @@ Public Class TestsImport
         ' 拡張子が大文字だけのフォルダもグループになる
         MakeJpeg(strRoot & "/2009-07-01/C.JPG", 640, 480)
         MakeJpeg(strRoot & "/top.jpg", 640, 480)
+        ' 壊れた JPEG は取り込まずに続ける
+        File.WriteAllText(strRoot & "/20090614旅行/x.jpg", "broken")
         File.SetLastWriteTime(strRoot & "/20090614旅行/b.jpg", #5/1/2010 8:00:00 AM#)
         Dim frm As frmMain = StartMain()
 
