@@ -274,6 +274,13 @@ Partial Public Class frmPdf
             MsgBox("余白は数値で入力してください。", MsgBoxStyle.Exclamation, "エラー")
             Exit Sub
         End If
+        ' 余白は 0 以上で、clsPdf の Short にできる大きさまで
+        For Each strMargin As String In New String() {Me.txtLeft.Text, Me.txtRight.Text, Me.txtTop.Text, Me.txtBottom.Text}
+            If CDbl(strMargin) < 0 Or CDbl(strMargin) > Short.MaxValue Then
+                MsgBox("余白は0以上の数値で入力してください。", MsgBoxStyle.Exclamation, "エラー")
+                Exit Sub
+            End If
+        Next
         If intIdx < 0 Then
             MsgBox("用紙サイズを選択してください。", MsgBoxStyle.Exclamation, "エラー")
             Exit Sub
