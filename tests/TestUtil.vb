@@ -12,10 +12,7 @@ Module TestUtil
         For Each frm As Form In objForms
             If Not frm.Visible Then Continue For
             ' 裏の自動取込が終わってから閉じる（取込中にデータベースを消さないため）
-            Dim th As Threading.Thread = CType(GetType(frmMain).GetField("thAutoImport", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Threading.Thread)
-            Do While th.IsAlive
-                Application.DoEvents()
-            Loop
+            WaitForAutoImport(frm)
             ' 閉じると End で終了するため隠すだけにする（破棄すると Mono では所有していた画面の後始末で落ちる）
             frm.Hide()
         Next
@@ -31,6 +28,14 @@ Module TestUtil
         g_objIni = New clsIni(strDir & "\picmng.ini")
         g_objProcLog = New clsLog(strDir & "/log/picmngproc.log")
         g_objLogonOwner = Nothing
+    End Sub
+
+    ' メイン画面の裏の自動取込（thAutoImport）が終わるまで画面の処理を続ける
+    Friend Sub WaitForAutoImport(ByVal frm As Form)
+        Dim th As Threading.Thread = CType(GetType(frmMain).GetField("thAutoImport", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Threading.Thread)
+        Do While th.IsAlive
+            Application.DoEvents()
+        Loop
     End Sub
 
     Friend Sub Run(ByVal strCmd As String, ByVal strArgs As String)

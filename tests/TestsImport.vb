@@ -171,10 +171,7 @@ Public Class TestsImport
             Application.DoEvents()
         Loop
         Assert.AreEqual({"管理者権限を持つユーザにログオンしてから実施してください。"}, ClickAnswering(AddressOf frm.mnuAllDelete.PerformClick, DialogResult.OK))
-        Dim th As Threading.Thread = CType(GetType(frmMain).GetField("thAutoImport", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Threading.Thread)
-        Do While th.IsAlive
-            Application.DoEvents()
-        Loop
+        WaitForAutoImport(frm)
         Assert.AreEqual(42, PictureCount())
     End Sub
 
