@@ -8,7 +8,7 @@ Imports System.IO
 Public Class clsImport
     Private strImportPath As String
     Private strImportMethod As String
-    Private strGtoupNameMethod As String
+    Private strGroupNameMethod As String
     Private blnPreviewMake As Boolean
     Private blnGetDateInfo As Boolean
     Private blnImportedGrpCheck As Boolean
@@ -27,7 +27,7 @@ Public Class clsImport
     Public Sub New(ByVal p_strImportPath As String, ByVal p_strImportMethod As String)
         strImportPath = p_strImportPath
         strImportMethod = p_strImportMethod
-        strGtoupNameMethod = "foldername"
+        strGroupNameMethod = "foldername"
         blnPreviewMake = True
         blnGetDateInfo = True
         strOwner = ""
@@ -181,7 +181,7 @@ Public Class clsImport
 
                             '確認画像作成
                             If blnPreviewMake Then
-                                clOriginal.MakePewviewPicture()
+                                clOriginal.MakePreviewPicture()
                             End If
                         End If
 
@@ -364,9 +364,9 @@ Public Class clsImport
         End If
 
         strValue = db.ReplaceStr(strValue)
-        If strGtoupNameMethod = "foldername" Then
+        If strGroupNameMethod = "foldername" Then
             strRtnTitle = strValue
-        ElseIf strGtoupNameMethod = "foldername-date" Then
+        ElseIf strGroupNameMethod = "foldername-date" Then
             ' Drops the date prefix, so a name in the form YYYYMMDD followed by "trip" gives
             ' "trip". intLen is counted even when GetDateInfo is off, so the prefix is still
             ' removed. Any other method leaves strRtnTitle as the caller passed it.
@@ -396,10 +396,10 @@ Public Class clsImport
     End Property
     Public Property GroupNameMethod() As String
         Get
-            Return strGtoupNameMethod
+            Return strGroupNameMethod
         End Get
         Set(ByVal Value As String)
-            strGtoupNameMethod = Value
+            strGroupNameMethod = Value
         End Set
     End Property
     Public Property PreviewMake() As Boolean

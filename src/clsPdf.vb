@@ -21,13 +21,13 @@ Public Class clsPdf
     Private strPdfPath As String
     Private blnProcessing As Boolean = False
     Private blnCancel As Boolean = False
-    Private intMakedWorkPicCount As String
+    Private intWorkPicCount As String
     Private intPrintedCount As Short
     Private blnResultOk As Boolean
     Private strMessage As String
 
     '同期印刷（写真）
-    Public Sub PrntPicture()
+    Public Sub PrintPicture()
         ' Writes one picture per page and overwrites picture.pdf. ResultOk becomes True only when
         ' every copy was added; a cancel or an exception leaves it False.
         g_objProcLog.write("PrntPicture", "I", "■印刷（写真）開始")
@@ -98,8 +98,8 @@ Public Class clsPdf
 
     '同期印刷（一覧）
     Public Sub PrintList()
-        ' Album layout: a table of Colmns columns, where each cell holds the picture over a
-        ' caption row. It overwrites picture.pdf the same way PrntPicture does.
+        ' Album layout: a table of Columns columns, where each cell holds the picture over a
+        ' caption row. It overwrites picture.pdf the same way PrintPicture does.
         Dim font As com.lowagie.text.pdf.BaseFont
         Dim psCell As com.lowagie.text.pdf.PdfPCell
         Dim ptCell As com.lowagie.text.pdf.PdfPCell
@@ -181,7 +181,7 @@ Public Class clsPdf
                 For j = 1 To CShort(strPictureWorkArray(i, 1))
                     '写真を出力位置の指定 列っ
                     intListCount += 1
-                    ' intListCount cycles from 1 to Colmns. After the loops it holds the number of
+                    ' intListCount cycles from 1 to Columns. After the loops it holds the number of
                     ' cells in the last table row.
                     If intListCount > intColumns Then intListCount = 1
                     tTextTable = New com.lowagie.text.pdf.PdfPTable(1)
@@ -231,7 +231,7 @@ Public Class clsPdf
             'アルバムのセル数調整
             g_objProcLog.write("PrintList", "I", "空白列作成開始。作成セル数：" & (intColumns - intListCount))
             Dim m As Short
-            ' Pads the last table row with empty cells so it holds Colmns cells, at the height
+            ' Pads the last table row with empty cells so it holds Columns cells, at the height
             ' taken from the last picture's psCell and ptCell. When the last row is already full,
             ' no cells are added.
             For m = 1 To CShort(intColumns - intListCount)
@@ -303,7 +303,7 @@ Public Class clsPdf
         End If
         g_objProcLog.write("MakeWorkArrayPicture", "I", "作業用ディレクトリ内ファイル削除")
         ReDim strPictureWorkArray(intPrintPicRecordCount - 1, 2)
-        intMakedWorkPicCount = 0
+        intWorkPicCount = 0
         For j = 0 To objPictureArray.Length - 1
             If objPictureArray(j).PrintCount > 0 Then
                 ' The file name is the four-digit source index, so picture 7 becomes 0007.jpg.
@@ -327,19 +327,19 @@ Public Class clsPdf
                     If Not plB Is Nothing Then plB.Dispose()
                     fis.Close()
                 End Try
-                strPictureWorkArray(intMakedWorkPicCount, 0) = strPdfWorkPath & "/" & strWorkFileName
-                strPictureWorkArray(intMakedWorkPicCount, 1) = objPictureArray(j).PrintCount
+                strPictureWorkArray(intWorkPicCount, 0) = strPdfWorkPath & "/" & strWorkFileName
+                strPictureWorkArray(intWorkPicCount, 1) = objPictureArray(j).PrintCount
                 ' TextMethodIndex 1 captions with the picture comment and 2 with PictureId. Any
                 ' other value leaves the caption empty.
                 If intTextMethodIndex = 1 Then
-                    strPictureWorkArray(intMakedWorkPicCount, 2) = objPictureArray(j).Comment
+                    strPictureWorkArray(intWorkPicCount, 2) = objPictureArray(j).Comment
                 ElseIf intTextMethodIndex = 2 Then
-                    strPictureWorkArray(intMakedWorkPicCount, 2) = objPictureArray(j).PictureId
+                    strPictureWorkArray(intWorkPicCount, 2) = objPictureArray(j).PictureId
                 Else
-                    strPictureWorkArray(intMakedWorkPicCount, 2) = ""
+                    strPictureWorkArray(intWorkPicCount, 2) = ""
                 End If
-                intMakedWorkPicCount += 1
-                strMessage = "作業用画像作成中・・・" & intMakedWorkPicCount & "/" & intPrintPicRecordCount
+                intWorkPicCount += 1
+                strMessage = "作業用画像作成中・・・" & intWorkPicCount & "/" & intPrintPicRecordCount
                 ' On cancel the remaining rows stay unfilled. Both callers check Cancel right
                 ' after this returns and stop before reading them.
                 If Me.blnCancel Then
@@ -369,7 +369,7 @@ Public Class clsPdf
         End Set
     End Property
 
-    Public Property Colmns() As Short
+    Public Property Columns() As Short
         Get
             Return intColumns
         End Get
@@ -414,7 +414,7 @@ Public Class clsPdf
         End Set
     End Property
 
-    Public Property Marginbottom() As Short
+    Public Property MarginBottom() As Short
         Get
             Return intMarginBottom
         End Get
@@ -482,10 +482,10 @@ Public Class clsPdf
 
     Public Property WorkPicCount() As Short
         Get
-            Return intMakedWorkPicCount
+            Return intWorkPicCount
         End Get
         Set(ByVal Value As Short)
-            intMakedWorkPicCount = Value
+            intWorkPicCount = Value
         End Set
     End Property
 
@@ -501,7 +501,7 @@ Public Class clsPdf
     ''' <summary>
     ''' Set to False at the start of each print, and to True only after a completed close.
     ''' </summary>
-    Public Property ResulrOk() As Boolean
+    Public Property ResultOk() As Boolean
         Get
             Return blnResultOk
         End Get

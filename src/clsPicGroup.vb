@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Data.OleDb
 
 ''' <summary>
-''' One row of the picgroup table. group_id is the key for Update and Delete, and DbDateSet rebuilds
+''' One row of the picgroup table. group_id is the key for Update and Delete, and DbDataSet rebuilds
 ''' every column from the members on each save.
 ''' </summary>
 Public Class clsPicGroup
@@ -363,7 +363,7 @@ Public Class clsPicGroup
         strGroupName = ""   '画像グループ名
         'グループ名未設定
         dateGroupDate = Nothing
-        ' Status, hidden and private flags start as "0", the same value DbDateSet writes when one
+        ' Status, hidden and private flags start as "0", the same value DbDataSet writes when one
         ' is blank.
         strStatus = "0"     '状態
         strStatus = "0"
@@ -375,7 +375,7 @@ Public Class clsPicGroup
         'プライベートデータとする
         strPrivateFlag = "0" 'プライベート制御
         strComment = ""     'コメント
-        ' Nothing for a Date is DateTime.MinValue, which DbDateSet saves as NULL.
+        ' Nothing for a Date is DateTime.MinValue, which DbDataSet saves as NULL.
         dateCreateDate = Nothing '登録日
         dateUpdateDate = Nothing '更新日
         ' A blank sort makes GetPictureObjArray order by modify_date_time.
@@ -433,13 +433,13 @@ Public Class clsPicGroup
             'データがある場合
             If objRs.Read = True Then
                 ' group_id, path, status, hidden_flag and private_flag are read without a null check,
-                ' so a NULL in any of them makes CStr throw. A blank parent_group_id, which DbDateSet
+                ' so a NULL in any of them makes CStr throw. A blank parent_group_id, which DbDataSet
                 ' writes as NULL, becomes "".
                 strGroupId = CStr(objRs.Item("group_id"))           '画像グループＩＤ
                 strPath = CStr(objRs.Item("path"))        '物理パス
                 strParentGroupId = obj_db.Nvl(objRs.Item("parent_group_id"))  '親画像グループＩＤ
 
-                ' NULL group_name, owner_id and comment become "", and DbDateSet writes "" back as
+                ' NULL group_name, owner_id and comment become "", and DbDataSet writes "" back as
                 ' NULL.
                 If IsDBNull(objRs.Item("group_name")) Then
                     strGroupName = "" '画像グループ名
@@ -500,7 +500,7 @@ Public Class clsPicGroup
     Public Sub DataInsert()
 
         'メンバー変数に設定されているデータをデータベース挿入用データに置き換える
-        DbDateSet()
+        DbDataSet()
 
         'マイデータベースオブジェクト生成
         Dim obj_db = New clsMyDb(g_strConStr)
@@ -538,7 +538,7 @@ Public Class clsPicGroup
     Public Sub Update()
 
         'メンバー変数に設定されているデータをデータベース挿入用データに置き換える
-        DbDateSet()
+        DbDataSet()
 
         'マイデータベースオブジェクト生成
         Dim obj_db = New clsMyDb(g_strConStr)
@@ -649,7 +649,7 @@ Public Class clsPicGroup
     '処理概要：
     '　１．メンバー変数の値をデータベースで追加、更新を行なう場合
     '　　　に必要なデータに整形する。
-    Private Sub DbDateSet()
+    Private Sub DbDataSet()
 
         'オブジェクト宣言
         Dim obj_db = New clsMyDb()

@@ -8,7 +8,7 @@ Imports System.Data.OleDb
 
 ''' <summary>
 ''' One row of the picture table, plus the size and dates read from the image file. The picture ID
-''' doubles as the file path: GetPictureFile stores the path there and MakePewviewPicture reopens it
+''' doubles as the file path: GetPictureFile stores the path there and MakePreviewPicture reopens it
 ''' as a file. Every save rebuilds all twelve columns from the members through DbDataSet, so a
 ''' member never set is written in its blank form.
 ''' </summary>
@@ -539,7 +539,7 @@ Public Class clsPicture
         Dim strPath As String
         'IDからプレビュー画像のパス取得
         If PreviewId <> "" Or PreviewId Is Nothing = False Then
-            ' Same path pattern MakePewviewPicture writes: StartupPath\preview\<preview ID>.jpg.
+            ' Same path pattern MakePreviewPicture writes: StartupPath\preview\<preview ID>.jpg.
             strPath = System.Windows.Forms.Application.StartupPath + "\preview\" + _
             strPreviewId + ".jpg"
             If File.Exists(strPath) Then
@@ -557,7 +557,7 @@ Public Class clsPicture
     '######################################################
     '処理概要：
     '　１．プレビュー画像を作成する
-    Public Sub MakePewviewPicture()
+    Public Sub MakePreviewPicture()
 
         Dim obj_db = New clsMyDb(g_strConStr)
 

@@ -71,7 +71,7 @@ Public Class frmImport
         Next
 
         ' The form opens in the idle state: settings and import usable, cancel off.
-        ConrolEnable(False)
+        ControlEnable(False)
 
     End Sub
 
@@ -121,7 +121,7 @@ Public Class frmImport
     End Function
 
     ' コントロールの使用可／不可　true:処理中　false:処理可
-    Private Sub ConrolEnable(ByVal blnImporting As Boolean)
+    Private Sub ControlEnable(ByVal blnImporting As Boolean)
 
         ' While importing, only cancel stays usable, so the settings cannot change and the form
         ' cannot be closed mid-run.
@@ -173,7 +173,7 @@ Public Class frmImport
         objImport.ImportedCheckFlag = chkImportedGrpCheck.Checked
         objImport.PreviewMake = chkMakePrev.Checked
 
-        ConrolEnable(True)
+        ControlEnable(True)
 
         ' 取込は別スレッドで行い、終わるまで経過を表示する（中断ボタンは押せる）
         Dim thImport As New System.Threading.Thread(AddressOf objImport.import)
@@ -186,7 +186,7 @@ Public Class frmImport
         Loop
 
         lblMessage.Text = objImport.ProcInfo
-        ConrolEnable(False)
+        ControlEnable(False)
 
     End Sub
 

@@ -639,7 +639,7 @@ Partial Public Class frmMain
         ' This reloads the current group's pictures and replaces the array the viewer is showing.
         objPictureArray = objCurrentGroup.GetPictureObjArray()
         For i As Long = 0 To objPictureArray.Length - 1
-            objPictureArray(i).MakePewviewPicture()
+            objPictureArray(i).MakePreviewPicture()
         Next
         Cursor.Current = Cursors.Default
         stbPanel3.Text = "ﾌﾟﾚﾋﾞｭｰ作成完了"
@@ -674,7 +674,7 @@ Partial Public Class frmMain
         End If
 
         ' The dialog receives the group and the picture array loaded when the group was selected.
-        frmPrint.PicGoup = objCurrentGroup
+        frmPrint.PicGroup = objCurrentGroup
         frmPrint.PictureArray = objPictureArray
         frmPrint.ShowDialog(Me)
     End Sub
@@ -700,7 +700,7 @@ Partial Public Class frmMain
     '   戻り値      なし
     '   修正履歴    2009/07/01 新規作成
     '---------------------------------------------------------------------------------------------
-    Private Sub OpernPicFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenFolder.Click
+    Private Sub OpenPicFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenFolder.Click
         If objCurrentGroup Is Nothing Then
             Exit Sub
         End If
@@ -785,7 +785,7 @@ Partial Public Class frmMain
     '   修正履歴    2009/06/14 新規作成
     '---------------------------------------------------------------------------------------------
     Private Sub Import_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImport.Click, mnuImport.Click
-        Dim objImporFrm As New frmImport
+        Dim objImportFrm As New frmImport
         Dim i As Int16
         If Me.PicGroupUpdateCheck(False, False) = False Then
             Exit Sub
@@ -813,7 +813,7 @@ Partial Public Class frmMain
         '不要なグループデータの削除
         Call DeleteNoUseGroup()
 
-        objImporFrm.ShowDialog(Me)
+        objImportFrm.ShowDialog(Me)
 
         '画面の再構築
         FormCtrlReset(True, True)

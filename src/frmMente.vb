@@ -21,7 +21,7 @@ Public Class frmMente
 
         OwnerItemsSet()
 
-        setGoupTable()
+        setGroupTable()
         setOwnerTable()
 
         SetOwnerData()
@@ -56,7 +56,7 @@ Public Class frmMente
         Next
     End Sub
 
-    Private Sub setGoupTable()
+    Private Sub setGroupTable()
         Dim dgdtb1 As New DataGridViewTextBoxColumn()
         Dim dgdtb2 As New DataGridViewTextBoxColumn()
         Dim dgdtb3 As New DataGridViewTextBoxColumn()

@@ -37,7 +37,7 @@ Partial Public Class frmPdf
         ' テキスト
         Dim strTextIdx As String = g_objIni.ReadIni("appset", "pdftextindex")
         ' 用紙サイズ
-        Dim strPapeSize As String = g_objIni.ReadIni("appset", "pdfpapersize")
+        Dim strPaperSize As String = g_objIni.ReadIni("appset", "pdfpapersize")
         ' 上余白
         Dim strMarginTop As String = g_objIni.ReadIni("appset", "pdftop")
         ' 下余白
@@ -129,8 +129,8 @@ Partial Public Class frmPdf
             For i As Integer = 0 To Me.strPaperSizeNameArray.Length - 1
                 Me.cmbPaperSize.Items.Add(Me.strPaperSizeNameArray(i))
 
-                If strPapeSize = Me.strPaperSizeNameArray(i) Then
-                    Me.cmbPaperSize.SelectedItem = strPapeSize
+                If strPaperSize = Me.strPaperSizeNameArray(i) Then
+                    Me.cmbPaperSize.SelectedItem = strPaperSize
                 End If
             Next
         End If
@@ -313,7 +313,7 @@ Partial Public Class frmPdf
         objPdf = New clsPdf
         objPdf.PictureArray = objPictureArray
         objPdf.PicGroup = objPicGroup
-        objPdf.Colmns = CShort(Me.cmbColNum.SelectedItem)
+        objPdf.Columns = CShort(Me.cmbColNum.SelectedItem)
         objPdf.TextMethodIndex = CShort(Me.cmbText.SelectedIndex)
         ' 用紙サイズ（mm）をポイントにする。横向きは幅と高さを入れ替える
         If Me.rdbSide.Checked Then
@@ -324,7 +324,7 @@ Partial Public Class frmPdf
             objPdf.PdfHeight = CShort(Me.intPaperSizeYArray(intIdx) * 2.83)
         End If
         objPdf.MarginTop = CShort(Me.txtTop.Text)
-        objPdf.Marginbottom = CShort(Me.txtBottom.Text)
+        objPdf.MarginBottom = CShort(Me.txtBottom.Text)
         objPdf.MarginLeft = CShort(Me.txtLeft.Text)
         objPdf.MarginRight = CShort(Me.txtRight.Text)
         objPdf.PdfOutPath = Me.txtPdfPath.Text
@@ -334,7 +334,7 @@ Partial Public Class frmPdf
         ' 出力は別スレッドで行い、終わるまで経過を表示する（キャンセルボタンは押せる）
         objPdf.Processing = True
         If Me.rdbOutMethPic.Checked Then
-            thPdf = New System.Threading.Thread(AddressOf objPdf.PrntPicture)
+            thPdf = New System.Threading.Thread(AddressOf objPdf.PrintPicture)
         Else
             thPdf = New System.Threading.Thread(AddressOf objPdf.PrintList)
         End If
@@ -347,7 +347,7 @@ Partial Public Class frmPdf
         ' 中断時は Processing が先に戻るため、picture.pdf を閉じ終わるまで待つ
         thPdf.Join()
 
-        If objPdf.ResulrOk Then
+        If objPdf.ResultOk Then
             strOutFile = System.IO.Path.Combine(objPdf.PdfOutPath, objPicGroup.GroupId & ".pdf")
             System.IO.File.Copy(objPdf.PdfPath, strOutFile, True)
             Me.lblInfo.Text = strOutFile & " に出力しました。"

@@ -21,7 +21,7 @@ Public Class frmPrint
 
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
 
-        ' PicGoup must be set before the form is shown, or this line fails.
+        ' PicGroup must be set before the form is shown, or this line fails.
         Me.lblGroupIdVal.Text = objPicGroup.GroupId
         Me.lblGroupNameVal.Text = objPicGroup.GroupName
 
@@ -75,17 +75,17 @@ Public Class frmPrint
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
 
-        Dim objPrintDig As New PrintDialog
+        Dim objPrintDlg As New PrintDialog
 
-        objPrintDig.PrinterSettings = objPrint.PrtDoc.PrinterSettings
-        objPrintDig.Document = objPrint.PrtDoc
+        objPrintDlg.PrinterSettings = objPrint.PrtDoc.PrinterSettings
+        objPrintDlg.Document = objPrint.PrtDoc
 
         ' The dialog holds the same document, so the settings applied here are what it shows.
         If SetPrintSettings() Then
             '印刷ダイアログ表示
-            If objPrintDig.ShowDialog = Windows.Forms.DialogResult.OK Then
+            If objPrintDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
                 '印刷
-                objPrint.PrtDoc = objPrintDig.Document
+                objPrint.PrtDoc = objPrintDlg.Document
                 objPrint.DateDrawIndex = Me.cmbDate.SelectedIndex
                 objPrint.Print(Me.objPictureArray, "print")
             End If
@@ -144,7 +144,7 @@ Public Class frmPrint
 
     End Function
 
-    Public Property PicGoup() As clsPicGroup
+    Public Property PicGroup() As clsPicGroup
         Get
             Return objPicGroup
         End Get
