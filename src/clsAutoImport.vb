@@ -38,7 +38,7 @@ Public Class clsAutoImport
     ''' </summary>
     Public Sub New(ByVal p_strImportPath As String)
         Dim cl_mydb As New clsMyDb
-        Dim cmd As OleDbDataReader
+        Dim objDr As OleDbDataReader
         Dim strSQL As String
 
         'global 変数を設定
@@ -48,37 +48,37 @@ Public Class clsAutoImport
         strSQL = "SELECT import_path , import_method ,owner_id , group_name_method , preview_make_flag , imported_grp_check ,get_date_flag FROM autoimport WHERE import_path='" + Replace(p_strImportPath, "'", "''") + "'"
 
         'SELECT実行
-        cmd = cl_mydb.ExecSelectAuto(strSQL)
-        If cmd.Read Then
-            strImportPath = CStr(cmd("import_path"))
-            strImportMethod = CStr(cmd("import_method"))
+        objDr = cl_mydb.ExecSelectAuto(strSQL)
+        If objDr.Read Then
+            strImportPath = CStr(objDr("import_path"))
+            strImportMethod = CStr(objDr("import_method"))
             ' owner_id is the only column here allowed to be NULL; it is read as "", and DbDataSet
             ' writes "" back as NULL, so a NULL owner survives a load and save.
-            If IsDBNull(cmd("owner_id")) Then
+            If IsDBNull(objDr("owner_id")) Then
                 strOwnerId = ""
             Else
-                strOwnerId = CStr(cmd("owner_id"))
+                strOwnerId = CStr(objDr("owner_id"))
             End If
-            strGroupNameMethod = CStr(cmd("group_name_method"))
+            strGroupNameMethod = CStr(objDr("group_name_method"))
             ' Flags are stored as the text '1' or '0'; any other value reads as False.
-            If cmd("preview_make_flag") = "1" Then
+            If objDr("preview_make_flag") = "1" Then
                 blnPreviewMakeFlag = True
             Else
                 blnPreviewMakeFlag = False
             End If
-            If cmd("imported_grp_check") = "1" Then
+            If objDr("imported_grp_check") = "1" Then
                 blnImportedGrpCheck = True
             Else
                 blnImportedGrpCheck = False
             End If
-            If cmd("get_date_flag") = "1" Then
+            If objDr("get_date_flag") = "1" Then
                 blnGetDateFlag = True
             Else
                 blnGetDateFlag = False
             End If
         End If
 
-        cmd.Close()
+        objDr.Close()
         'Dbクローズ
         cl_mydb.CloseDb()
     End Sub

@@ -50,7 +50,7 @@ Public Class clsObjList
         Dim lngRecCount As Long
 
         lngRecCount = CInt(objMyDb.DLookUp("owner", "COUNT(*)", strWhere))
-        Dim objPicgroup(lngRecCount - 1) As clsOwner
+        Dim objOwner(lngRecCount - 1) As clsOwner
 
         If strWhere <> "" Then
             strWhere = " WHERE " & strWhere
@@ -64,14 +64,14 @@ Public Class clsObjList
 
         i = 0
         Do While (objDr.Read())
-            objPicgroup(i) = New clsOwner(objDr("owner_id"))
+            objOwner(i) = New clsOwner(objDr("owner_id"))
             i += 1
         Loop
 
         objDr.Close()
         objMyDb.CloseDb()
 
-        Return objPicgroup
+        Return objOwner
 
     End Function
 
@@ -86,7 +86,7 @@ Public Class clsObjList
         Dim lngRecCount As Long
 
         lngRecCount = CInt(objMyDb.DLookUp("autoimport", "COUNT(*)", strWhere))
-        Dim objPicgroup(lngRecCount - 1) As clsAutoImport
+        Dim objAutoImport(lngRecCount - 1) As clsAutoImport
 
         If strWhere <> "" Then
             strWhere = " WHERE " & strWhere
@@ -100,14 +100,14 @@ Public Class clsObjList
 
         i = 0
         Do While (objDr.Read())
-            objPicgroup(i) = New clsAutoImport(objDr("import_path"))
+            objAutoImport(i) = New clsAutoImport(objDr("import_path"))
             i += 1
         Loop
 
         objDr.Close()
         objMyDb.CloseDb()
 
-        Return objPicgroup
+        Return objAutoImport
 
     End Function
 

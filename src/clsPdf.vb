@@ -113,7 +113,7 @@ Public Class clsPdf
         Dim pw As com.lowagie.text.pdf.PdfWriter
         Dim rec As com.lowagie.text.Rectangle
         Dim strFontPath As String
-        Dim pdfPrintTable As com.lowagie.text.pdf.PdfPCell
+        Dim pdfPrintCell As com.lowagie.text.pdf.PdfPCell
 
         'TTFフォント読み込み
         strFontPath = Environment.GetEnvironmentVariable("windir")
@@ -148,25 +148,25 @@ Public Class clsPdf
             ' gives 134.5, which is rounded to the even Short 134.
             intListWidth = intAreaWidth / intColumns
             '一列の幅
-            Dim dplTableWidth() As Single
-            ReDim dplTableWidth(intColumns - 1)
+            Dim dblTableWidth() As Single
+            ReDim dblTableWidth(intColumns - 1)
             Dim k As Short
-            For k = 0 To dplTableWidth.Length - 1
-                dplTableWidth(k) = intListWidth
+            For k = 0 To dblTableWidth.Length - 1
+                dblTableWidth(k) = intListWidth
             Next
-            lt.setWidths(dplTableWidth)
+            lt.setWidths(dblTableWidth)
             lt.WidthPercentage = 100.0F
             ' The cell height is three quarters of the column width, and the picture takes 90% of
             ' each. Width 134 gives a cell height of 100 (100.5 rounded to even) and a picture of
             ' 121 by 90.
-            Dim dplCellHeight As Short = intListWidth * 0.75
-            g_objProcLog.write("PrintList", "I", "1列の幅=" & CShort(intListWidth) & "　列の高さ=" & CShort(dplCellHeight))
-            Dim dplImageWidth As Short = intListWidth * 0.9
-            Dim dplImageHeight As Short = dplCellHeight * 0.9
-            g_objProcLog.write("PrintList", "I", "写真の幅=" & CShort(dplImageWidth) & "　列の高さ=" & CShort(dplImageHeight))
+            Dim intCellHeight As Short = intListWidth * 0.75
+            g_objProcLog.write("PrintList", "I", "1列の幅=" & CShort(intListWidth) & "　列の高さ=" & CShort(intCellHeight))
+            Dim intImageWidth As Short = intListWidth * 0.9
+            Dim intImageHeight As Short = intCellHeight * 0.9
+            g_objProcLog.write("PrintList", "I", "写真の幅=" & CShort(intImageWidth) & "　列の高さ=" & CShort(intImageHeight))
 
             'PDF出力処理
-            MakeWorkArrayPicture(dplImageWidth, dplImageHeight)
+            MakeWorkArrayPicture(intImageWidth, intImageHeight)
             If Me.blnCancel Then
                 pdf.add(New com.lowagie.text.Paragraph("処理中断"))
                 pdf.close()
@@ -190,11 +190,11 @@ Public Class clsPdf
                     tTextTable.setWidths(dblCellWidth)
                     tTextTable.WidthPercentage = 100.0F
                     img = com.lowagie.text.Image.getInstance(strPictureWorkArray(i, 0))
-                    img.scaleAbsolute(dplImageWidth, dplImageHeight)
+                    img.scaleAbsolute(intImageWidth, intImageHeight)
                     psCell = New com.lowagie.text.pdf.PdfPCell(img)
                     psCell.setHorizontalAlignment(1)
                     psCell.setVerticalAlignment(5)
-                    psCell.setFixedHeight(dplCellHeight)
+                    psCell.setFixedHeight(intCellHeight)
                     psCell.setBorderWidth(0)
                     ptCell = New com.lowagie.text.pdf.PdfPCell(New _
                         com.lowagie.text.Paragraph(strPictureWorkArray(i, 2), f))
@@ -202,17 +202,17 @@ Public Class clsPdf
                     ptCell.setVerticalAlignment(5)
                     ' The caption row is a fifth of the picture cell height, which is 20 for a
                     ' cell of 100.
-                    ptCell.setFixedHeight(dplCellHeight * 0.2)
+                    ptCell.setFixedHeight(intCellHeight * 0.2)
                     ptCell.setBorderWidth(0)
                     tTextTable.addCell(psCell)
                     tTextTable.addCell(ptCell)
-                    pdfPrintTable = New com.lowagie.text.pdf.PdfPCell(tTextTable)
-                    pdfPrintTable.setHorizontalAlignment(1)
-                    pdfPrintTable.setVerticalAlignment(5)
+                    pdfPrintCell = New com.lowagie.text.pdf.PdfPCell(tTextTable)
+                    pdfPrintCell.setHorizontalAlignment(1)
+                    pdfPrintCell.setVerticalAlignment(5)
                     ' The outer cell is fixed to picture height plus caption height, so all cells
                     ' in a row line up.
-                    pdfPrintTable.setFixedHeight(psCell.height() + ptCell.height())
-                    lt.addCell(pdfPrintTable)
+                    pdfPrintCell.setFixedHeight(psCell.height() + ptCell.height())
+                    lt.addCell(pdfPrintCell)
                     g_objProcLog.write("PrintList", "I", "画像パス=" & strPictureWorkArray(i, 0))
                     img = Nothing
                     intPrintedCount += 1
@@ -236,12 +236,12 @@ Public Class clsPdf
             ' no cells are added.
             For m = 1 To CShort(intColumns - intListCount)
                 '空白を作る
-                pdfPrintTable = New com.lowagie.text.pdf.PdfPCell(New _
+                pdfPrintCell = New com.lowagie.text.pdf.PdfPCell(New _
                     com.lowagie.text.Paragraph(""))
-                pdfPrintTable.setHorizontalAlignment(1)
-                pdfPrintTable.setVerticalAlignment(5)
-                pdfPrintTable.setFixedHeight(psCell.height() + ptCell.height())
-                lt.addCell(pdfPrintTable)
+                pdfPrintCell.setHorizontalAlignment(1)
+                pdfPrintCell.setVerticalAlignment(5)
+                pdfPrintCell.setFixedHeight(psCell.height() + ptCell.height())
+                lt.addCell(pdfPrintCell)
                 g_objProcLog.write("PrintList", "I", "空白列作成：" & m)
             Next
             pdf.add(lt)
@@ -261,8 +261,8 @@ Public Class clsPdf
     ''' backslash, LastIndexOf returns -1 and the whole string comes back.
     ''' </summary>
     Private Function GetFileName(ByVal strPath As String) As String
-        Dim p_intIndex As Short = strPath.LastIndexOf("\")
-        Return strPath.Substring(p_intIndex + 1, strPath.Length - p_intIndex - 1)
+        Dim intIndex As Short = strPath.LastIndexOf("\")
+        Return strPath.Substring(intIndex + 1, strPath.Length - intIndex - 1)
     End Function
 
     ''' <summary>
@@ -276,7 +276,7 @@ Public Class clsPdf
         Dim i, j As Short
         Dim fis As FileStream
         Dim img As Image
-        Dim plB As Bitmap
+        Dim bm As Bitmap
         Dim strFiles() As String
         Dim strWorkFileName As String
 
@@ -310,21 +310,21 @@ Public Class clsPdf
                 strWorkFileName = Right("0000" & j, 4) & ".jpg"
                 fis = New FileStream(objPictureArray(j).PictureId, FileMode.Open, FileAccess.Read)
                 img = Nothing
-                plB = Nothing
+                bm = Nothing
                 Try
                     g_objProcLog.write("MakeWorkArrayPicture", "I", "画像ファイル読み込み完了:" & objPictureArray(j).PictureId)
                     img = Image.FromStream(fis, False, False)
                     g_objProcLog.write("MakeWorkArrayPicture", "I", "画像イメージ取得完了")
                     ' Width and height are forced to the target size, so a picture whose ratio differs
                     ' is stretched. The same size is used again by scaleAbsolute in both callers.
-                    plB = New Bitmap(img, p_intPictureWidth, p_intPictureHeight)
+                    bm = New Bitmap(img, p_intPictureWidth, p_intPictureHeight)
                     g_objProcLog.write("MakeWorkArrayPicture", "I", "画像イメージ（サイズ変更後）取得完了")
-                    plB.Save(strPdfWorkPath & "/" & strWorkFileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    bm.Save(strPdfWorkPath & "/" & strWorkFileName, System.Drawing.Imaging.ImageFormat.Jpeg)
                 Finally
                     ' The image, bitmap and stream are released before the next file is opened, also
                     ' when reading or saving fails, so no source file stays open.
                     If Not img Is Nothing Then img.Dispose()
-                    If Not plB Is Nothing Then plB.Dispose()
+                    If Not bm Is Nothing Then bm.Dispose()
                     fis.Close()
                 End Try
                 strPictureWorkArray(intWorkPicCount, 0) = strPdfWorkPath & "/" & strWorkFileName

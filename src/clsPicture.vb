@@ -122,7 +122,7 @@ Public Class clsPicture
     '******************************************************
     '印刷回数(挿入、更新用)
     '******************************************************
-    Private intInsPrintCount As String
+    Private strInsPrintCount As String
 
     '******************************************************
     '状態(挿入、更新用)
@@ -471,7 +471,7 @@ Public Class clsPicture
                             strInsTalk + "," + _
                             strInsAngle + "," + _
                             strInsDispMethod + "," + _
-                            intInsPrintCount + "," + _
+                            strInsPrintCount + "," + _
                             strInsStatus + "," + _
                             strInsComment + "," + _
                             strInsGroupId + "" + _
@@ -507,7 +507,7 @@ Public Class clsPicture
                             "talk_date_time=" + strInsTalk + "," + _
                             "angle=" + strInsAngle + "," + _
                             "disp_method=" + strInsDispMethod + "," + _
-                            "print_count=" + intInsPrintCount + "," + _
+                            "print_count=" + strInsPrintCount + "," + _
                             "status=" + strInsStatus + "," + _
                             "comment=" + strInsComment + "," + _
                             "group_id=" + strInsGroupId + " " + _
@@ -687,9 +687,9 @@ Public Class clsPicture
 
         '印刷回数
         If intPrintCount = 0 Then
-            intInsPrintCount = CStr(0)
+            strInsPrintCount = CStr(0)
         Else
-            intInsPrintCount = CStr(intPrintCount)
+            strInsPrintCount = CStr(intPrintCount)
         End If
 
         '状態

@@ -139,11 +139,11 @@ Public Class clsPrint
     ''' Runs once per page. intPrintedCnt selects the slot, and HasMorePages decides whether another
     ''' page follows.
     ''' </summary>
-    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles objPrtDoc.PrintPage
+    Private Sub objPrtDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles objPrtDoc.PrintPage
 
-        Dim msFrame As FileStream
+        Dim objFs As FileStream
         Dim imgTrgt As Image
-        Dim intImgWidth As Int32
+        Dim intImgWidth As Integer
         Dim intImgHeight As Integer
         Dim intDate_x As Integer
         Dim intDate_Y As Integer
@@ -155,13 +155,13 @@ Public Class clsPrint
 
         g_objProcLog.write(strThisProcName, "I", ">>印刷開始")
 
-        msFrame = New FileStream(strPrintFilePathArray(intPrintedCnt), FileMode.Open, FileAccess.Read)
+        objFs = New FileStream(strPrintFilePathArray(intPrintedCnt), FileMode.Open, FileAccess.Read)
 
         ' 描画に失敗しても画像とファイルは閉じる
         Try
             ' GDI+ needs the stream open for as long as the image is used, so the stream is closed
             ' only after the image is disposed.
-            imgTrgt = Image.FromStream(msFrame, False, False)
+            imgTrgt = Image.FromStream(objFs, False, False)
 
             g_objProcLog.write(strThisProcName, "I", "画像読み込み完了：" & strPrintFilePathArray(intPrintedCnt))
             '印刷可能エリア設定
@@ -172,39 +172,38 @@ Public Class clsPrint
             End If
             If objPrtDoc.DefaultPageSettings.Landscape Then
 
-                ' PrintableArea is always reported in portrait orientation. intImgHeight therefore
-                ' holds the drawn width, and intImgWidth holds the drawn height.
-                intImgHeight = CInt(objArea.Height)
-                intImgWidth = CInt(objArea.Width)
+                ' PrintableArea is always reported in portrait orientation, so its sides swap here.
+                intImgWidth = CInt(objArea.Height)
+                intImgHeight = CInt(objArea.Width)
 
             Else
 
-                intImgHeight = CInt(objArea.Width)
-                intImgWidth = CInt(objArea.Height)
+                intImgWidth = CInt(objArea.Width)
+                intImgHeight = CInt(objArea.Height)
 
             End If
-            intImgHeight = intImgHeight - objPrtDoc.DefaultPageSettings.Margins.Left - objPrtDoc.DefaultPageSettings.Margins.Right
-            intImgWidth = intImgWidth - objPrtDoc.DefaultPageSettings.Margins.Top - objPrtDoc.DefaultPageSettings.Margins.Bottom
+            intImgWidth = intImgWidth - objPrtDoc.DefaultPageSettings.Margins.Left - objPrtDoc.DefaultPageSettings.Margins.Right
+            intImgHeight = intImgHeight - objPrtDoc.DefaultPageSettings.Margins.Top - objPrtDoc.DefaultPageSettings.Margins.Bottom
 
             g_objProcLog.write(strThisProcName, "I", "余白LFFT:" & objPrtDoc.DefaultPageSettings.Margins.Left & " , TOP:" & objPrtDoc.DefaultPageSettings.Margins.Top _
                                               & " , RIGHT:" & objPrtDoc.DefaultPageSettings.Margins.Right & " , BOTTOM:" & objPrtDoc.DefaultPageSettings.Margins.Bottom)
 
-            g_objProcLog.write(strThisProcName, "I", "印刷可能エリア：" & intImgHeight & " X " & intImgWidth)
+            g_objProcLog.write(strThisProcName, "I", "印刷可能エリア：" & intImgWidth & " X " & intImgHeight)
 
             ' The photo is stretched to fill the area, so its aspect ratio is not kept.
             e.Graphics.DrawImage(imgTrgt, _
                                     objPrtDoc.DefaultPageSettings.Margins.Left, _
                                     objPrtDoc.DefaultPageSettings.Margins.Top, _
-                                    intImgHeight, _
-                                    intImgWidth)
+                                    intImgWidth, _
+                                    intImgHeight)
 
             '日付のプリントサイズを決定する。
             If datePrintPicDateArray(intPrintedCnt) <> Nothing Then
 
                 ' For a 1100 x 850 area, the date goes at x 962 and y 786, in 16-point text.
-                intDate_x = CInt(intImgHeight * 175 / 200)
-                intDate_Y = CInt(intImgWidth * 185 / 200)
-                intTextFontSize = CInt((intImgHeight + intImgWidth) * 1 / 120)
+                intDate_x = CInt(intImgWidth * 175 / 200)
+                intDate_Y = CInt(intImgHeight * 185 / 200)
+                intTextFontSize = CInt((intImgWidth + intImgHeight) * 1 / 120)
 
                 datDateData = DirectCast(datePrintPicDateArray(intPrintedCnt), Date)
 
@@ -234,7 +233,7 @@ Public Class clsPrint
 
         Finally
             If imgTrgt IsNot Nothing Then imgTrgt.Dispose()
-            msFrame.Close()
+            objFs.Close()
         End Try
 
     End Sub

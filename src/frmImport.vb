@@ -29,7 +29,7 @@ Public Class frmImport
     '　引数：なし
     '　戻値：なし
     '*********************************************************************************
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmImport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.FormBorderStyle = FormBorderStyle.FixedSingle
 
         '／／取り込み方法

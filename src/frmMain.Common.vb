@@ -156,7 +156,7 @@ Partial Public Class frmMain
 
         Dim strResult As String
         Dim lng現在 As Long
-        Dim lng経過 As Long
+        Dim lng基準月 As Long
         Dim lng基準 As Long
 
 
@@ -164,8 +164,8 @@ Partial Public Class frmMain
         ' months; the day of the month is ignored.
         lng現在 = Format(Now, "yyyy") * 12 + Format(Now, "MM")
         lng基準 = objCurrentGroup.GroupDate.Year
-        lng経過 = objCurrentGroup.GroupDate.Month
-        lng基準 = lng基準 * 12 + lng経過
+        lng基準月 = objCurrentGroup.GroupDate.Month
+        lng基準 = lng基準 * 12 + lng基準月
 
         Dim intSa As Integer
         intSa = lng現在 - lng基準
@@ -203,7 +203,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' End stops the whole program at once when this screen closes.
     ''' </summary>
-    Private Sub frmMainView_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmMain_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 
         End
     End Sub

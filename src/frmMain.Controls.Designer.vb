@@ -4,7 +4,7 @@ Partial Class frmMain
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents mnu As System.Windows.Forms.MenuStrip
     Friend WithEvents mnuProgram As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents cmbLogin As System.Windows.Forms.Button
+    Friend WithEvents cmdLogin As System.Windows.Forms.Button
     Friend WithEvents cmdImport As System.Windows.Forms.Button
     Friend WithEvents txtSearchKeyword As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
@@ -16,8 +16,8 @@ Partial Class frmMain
     Friend WithEvents lsvDateGroup As System.Windows.Forms.ListView
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents cmbSearchOwner As System.Windows.Forms.ComboBox
-    Friend WithEvents cmbSearchExe As System.Windows.Forms.Button
-    Friend WithEvents cmbClear As System.Windows.Forms.Button
+    Friend WithEvents cmdSearchExe As System.Windows.Forms.Button
+    Friend WithEvents cmdClear As System.Windows.Forms.Button
     Friend WithEvents lblCount As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents txtGroupName As System.Windows.Forms.TextBox

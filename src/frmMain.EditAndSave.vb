@@ -355,7 +355,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Handles Resize, so this runs on every size step and not only when resizing ends.
     ''' </summary>
-    Private Sub frmMain_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         'Viewの大きさが変わるたびコントロールを再初期化する
         '＊ピクチャーボックス
         '＊テキストボックス

@@ -19,7 +19,7 @@ Partial Public Class frmMain
         'コンボボックスの設定
         Me.cmbSearchYear.Items.Clear()
         ' The blank first entry means no year filter. DispDateGroup skips the year condition when
-        ' "" is selected, and cmbClear_Click selects it.
+        ' "" is selected, and cmdClear_Click selects it.
         Me.cmbSearchYear.Items.Add("")
 
         objList = New clsObjList
@@ -47,11 +47,11 @@ Partial Public Class frmMain
         g_objProcLog.write(strProcName, "I", "■年リスト取得完了")
     End Sub
 
-    Private Sub lstYear_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSearchYear.SelectedIndexChanged
+    Private Sub cmbSearchYear_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSearchYear.SelectedIndexChanged
         Dim strMonth As String
         Dim objGroup() As clsPicGroup
         Dim objList As clsObjList
-        Dim clsDb As New clsMyDb()
+        Dim objMyDb As New clsMyDb()
 
         cmbSearchMonth.Items.Clear()
 
@@ -60,9 +60,9 @@ Partial Public Class frmMain
         cmbSearchMonth.Items.Add("")
 
         objList = New clsObjList
-        ' Every value concatenated into SQL text in this form goes through clsDb.ReplaceStr first.
+        ' Every value concatenated into SQL text in this form goes through objMyDb.ReplaceStr first.
         ' New conditions follow the same pattern.
-        objList.Where = "status ='0' AND hidden_flag='0' AND FORMAT(group_date,'yyyy')='" & clsDb.ReplaceStr(CStr(cmbSearchYear.SelectedItem)) & "'"
+        objList.Where = "status ='0' AND hidden_flag='0' AND FORMAT(group_date,'yyyy')='" & objMyDb.ReplaceStr(CStr(cmbSearchYear.SelectedItem)) & "'"
         objList.Sort = "group_date"
 
         objGroup = objList.GetGroupList()
@@ -88,7 +88,7 @@ Partial Public Class frmMain
     '   戻り値      なし
     '   修正履歴    2009/06/14 新規作成
     '---------------------------------------------------------------------------------------------
-    Private Sub cmbSearchExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSearchExe.Click
+    Private Sub cmdSearchExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearchExe.Click
         DispDateGroup()
     End Sub
 
@@ -97,7 +97,7 @@ Partial Public Class frmMain
     '   戻り値      なし
     '   修正履歴    2009/06/28 新規作成
     '---------------------------------------------------------------------------------------------
-    Private Sub cmbClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbClear.Click
+    Private Sub cmdClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClear.Click
         txtSearchKeyword.Text = ""
         cmbSearchYear.SelectedItem = ""
         cmbSearchMonth.SelectedItem = ""
@@ -115,7 +115,7 @@ Partial Public Class frmMain
         Dim objListGroup As clsPicGroup()
         Dim objList As clsObjList
         Dim strBackColor As String = ""
-        Dim clsDb As New clsMyDb()
+        Dim objMyDb As New clsMyDb()
         Dim strList(4) As String
 
         Dim objOwnerList As clsOwner()
@@ -148,24 +148,24 @@ Partial Public Class frmMain
             objList.Where += ")"                'OR付加時の括弧
         Else
             objList.Where += "OR (pg.owner_id IS NOT NULL AND pg.private_flag = '1'" & _
-                            " AND pg.owner_id='" & clsDb.ReplaceStr(CStr(g_objLogonOwner.OwnerId)) & "'))"
+                            " AND pg.owner_id='" & objMyDb.ReplaceStr(CStr(g_objLogonOwner.OwnerId)) & "'))"
         End If
 
         If cmbSearchYear.SelectedItem <> Nothing And cmbSearchYear.SelectedItem <> "" Then
-            objList.Where += " AND FORMAT(pg.group_date,'yyyy')='" & clsDb.ReplaceStr(CStr(cmbSearchYear.SelectedItem)) & "'"
+            objList.Where += " AND FORMAT(pg.group_date,'yyyy')='" & objMyDb.ReplaceStr(CStr(cmbSearchYear.SelectedItem)) & "'"
         End If
 
         If cmbSearchMonth.SelectedItem <> Nothing And cmbSearchMonth.SelectedItem <> "" Then
-            objList.Where += " AND FORMAT(pg.group_date,'mm')='" & clsDb.ReplaceStr(CStr(cmbSearchMonth.SelectedItem)) & "'"
+            objList.Where += " AND FORMAT(pg.group_date,'mm')='" & objMyDb.ReplaceStr(CStr(cmbSearchMonth.SelectedItem)) & "'"
         End If
 
         If txtSearchKeyword.Text <> "" Then
-            objList.Where += " AND (pg.group_name like '%" & clsDb.ReplaceStr(txtSearchKeyword.Text) & _
-                         "%' OR EXISTS(SELECT * FROM picture p WHERE p.group_id=pg.group_id AND p.comment LIKE '%" & clsDb.ReplaceStr(txtSearchKeyword.Text) & "%'))"
+            objList.Where += " AND (pg.group_name like '%" & objMyDb.ReplaceStr(txtSearchKeyword.Text) & _
+                         "%' OR EXISTS(SELECT * FROM picture p WHERE p.group_id=pg.group_id AND p.comment LIKE '%" & objMyDb.ReplaceStr(txtSearchKeyword.Text) & "%'))"
         End If
 
         If cmbSearchOwner.SelectedItem <> "" Then
-            objList.Where += " AND pg.owner_id = '" & clsDb.ReplaceStr(CStr(cmbSearchOwner.SelectedItem)) & "'"
+            objList.Where += " AND pg.owner_id = '" & objMyDb.ReplaceStr(CStr(cmbSearchOwner.SelectedItem)) & "'"
         End If
 
         g_objProcLog.write("DispDateGroup", "I", "条件指定完了：" & objList.Where)
@@ -239,7 +239,7 @@ Partial Public Class frmMain
     '   戻り値      なし
     '   修正履歴    2009/06/14 新規作成
     '---------------------------------------------------------------------------------------------
-    Private Sub lstGroup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lsvDateGroup.SelectedIndexChanged
+    Private Sub lsvDateGroup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lsvDateGroup.SelectedIndexChanged
         DispPicBefore(False)
     End Sub
 
@@ -579,8 +579,8 @@ Partial Public Class frmMain
     '   戻り値      なし
     '   修正履歴    2009/06/14 新規作成
     '---------------------------------------------------------------------------------------------
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuLogin.Click, _
-                                                                                            cmbLogin.Click
+    Private Sub mnuLogin_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuLogin.Click, _
+                                                                                            cmdLogin.Click
         Dim objFrm As New frmLogon
 
         ' Login, logout, exit, import and maintenance all call PicGroupUpdateCheck(False, False)
@@ -700,7 +700,7 @@ Partial Public Class frmMain
     '   戻り値      なし
     '   修正履歴    2009/07/01 新規作成
     '---------------------------------------------------------------------------------------------
-    Private Sub OpenPicFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenFolder.Click
+    Private Sub mnuOpenFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenFolder.Click
         If objCurrentGroup Is Nothing Then
             Exit Sub
         End If
@@ -741,7 +741,7 @@ Partial Public Class frmMain
         '本処理の実行。(履歴情報の登録は実施しない)
         Dim objList() As clsPicGroup
         Dim objGroupList As clsObjList
-        Dim clsDb As New clsMyDb()
+        Dim objMyDb As New clsMyDb()
 
         If objCurrentGroup Is Nothing Then
             MsgBox("グループが選択されていません。", MsgBoxStyle.Exclamation, "グループ削除処理")
@@ -762,7 +762,7 @@ Partial Public Class frmMain
         objGroupList = New clsObjList
         ' Groups in the list are top-level, so their parent_group_id equals their own group_id.
         ' This query therefore also returns the current group, not only its children.
-        objGroupList.Where = "parent_group_id='" & clsDb.ReplaceStr(CStr(objCurrentGroup.GroupId)) & "'"
+        objGroupList.Where = "parent_group_id='" & objMyDb.ReplaceStr(CStr(objCurrentGroup.GroupId)) & "'"
         objList = objGroupList.GetGroupList()
         For i As Integer = 0 To objList.Length - 1
             objList(i).Delete()

@@ -13,8 +13,8 @@ Partial Class frmMain
         Me.cmbSort = New System.Windows.Forms.ComboBox
         Me.Label11 = New System.Windows.Forms.Label
         Me.lblCount = New System.Windows.Forms.Label
-        Me.cmbClear = New System.Windows.Forms.Button
-        Me.cmbSearchExe = New System.Windows.Forms.Button
+        Me.cmdClear = New System.Windows.Forms.Button
+        Me.cmdSearchExe = New System.Windows.Forms.Button
         Me.Label5 = New System.Windows.Forms.Label
         Me.cmbSearchOwner = New System.Windows.Forms.ComboBox
         Me.lsvDateGroup = New System.Windows.Forms.ListView
@@ -44,7 +44,7 @@ Partial Class frmMain
         Me.mnuMente = New System.Windows.Forms.ToolStripMenuItem
         Me.ヘルプHToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem
-        Me.cmbLogin = New System.Windows.Forms.Button
+        Me.cmdLogin = New System.Windows.Forms.Button
         Me.cmdImport = New System.Windows.Forms.Button
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.chkHidden = New System.Windows.Forms.CheckBox
@@ -144,8 +144,8 @@ Partial Class frmMain
         Me.GroupBox1.Controls.Add(Me.cmbSort)
         Me.GroupBox1.Controls.Add(Me.Label11)
         Me.GroupBox1.Controls.Add(Me.lblCount)
-        Me.GroupBox1.Controls.Add(Me.cmbClear)
-        Me.GroupBox1.Controls.Add(Me.cmbSearchExe)
+        Me.GroupBox1.Controls.Add(Me.cmdClear)
+        Me.GroupBox1.Controls.Add(Me.cmdSearchExe)
         Me.GroupBox1.Controls.Add(Me.Label5)
         Me.GroupBox1.Controls.Add(Me.cmbSearchOwner)
         Me.GroupBox1.Controls.Add(Me.lsvDateGroup)
@@ -197,23 +197,23 @@ Partial Class frmMain
         Me.lblCount.TabIndex = 26
         Me.lblCount.Text = "件数："
         '
-        'cmbClear
+        'cmdClear
         '
-        Me.cmbClear.Location = New System.Drawing.Point(104, 174)
-        Me.cmbClear.Name = "cmbClear"
-        Me.cmbClear.Size = New System.Drawing.Size(90, 25)
-        Me.cmbClear.TabIndex = 24
-        Me.cmbClear.Text = "条件クリア(&C)"
-        Me.cmbClear.UseVisualStyleBackColor = True
+        Me.cmdClear.Location = New System.Drawing.Point(104, 174)
+        Me.cmdClear.Name = "cmdClear"
+        Me.cmdClear.Size = New System.Drawing.Size(90, 25)
+        Me.cmdClear.TabIndex = 24
+        Me.cmdClear.Text = "条件クリア(&C)"
+        Me.cmdClear.UseVisualStyleBackColor = True
         '
-        'cmbSearchExe
+        'cmdSearchExe
         '
-        Me.cmbSearchExe.Location = New System.Drawing.Point(8, 174)
-        Me.cmbSearchExe.Name = "cmbSearchExe"
-        Me.cmbSearchExe.Size = New System.Drawing.Size(90, 25)
-        Me.cmbSearchExe.TabIndex = 23
-        Me.cmbSearchExe.Text = "検索(&S)"
-        Me.cmbSearchExe.UseVisualStyleBackColor = True
+        Me.cmdSearchExe.Location = New System.Drawing.Point(8, 174)
+        Me.cmdSearchExe.Name = "cmdSearchExe"
+        Me.cmdSearchExe.Size = New System.Drawing.Size(90, 25)
+        Me.cmdSearchExe.TabIndex = 23
+        Me.cmdSearchExe.Text = "検索(&S)"
+        Me.cmdSearchExe.UseVisualStyleBackColor = True
         '
         'Label5
         '
@@ -421,14 +421,14 @@ Partial Class frmMain
         Me.mnuHelp.Size = New System.Drawing.Size(227, 22)
         Me.mnuHelp.Text = "ヘルプドキュメント表示(&D)"
         '
-        'cmbLogin
+        'cmdLogin
         '
-        Me.cmbLogin.Location = New System.Drawing.Point(10, 30)
-        Me.cmbLogin.Name = "cmbLogin"
-        Me.cmbLogin.Size = New System.Drawing.Size(80, 25)
-        Me.cmbLogin.TabIndex = 1
-        Me.cmbLogin.Text = "ログイン(&L)"
-        Me.cmbLogin.UseVisualStyleBackColor = True
+        Me.cmdLogin.Location = New System.Drawing.Point(10, 30)
+        Me.cmdLogin.Name = "cmdLogin"
+        Me.cmdLogin.Size = New System.Drawing.Size(80, 25)
+        Me.cmdLogin.TabIndex = 1
+        Me.cmdLogin.Text = "ログイン(&L)"
+        Me.cmdLogin.UseVisualStyleBackColor = True
         '
         'cmdImport
         '
@@ -1128,7 +1128,7 @@ Partial Class frmMain
         Me.Controls.Add(Me.cmdMoveB5)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.cmdImport)
-        Me.Controls.Add(Me.cmbLogin)
+        Me.Controls.Add(Me.cmdLogin)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.mnu)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)

@@ -212,7 +212,7 @@ Partial Public Class frmPdf
 
     End Sub
 
-    Private Sub cmbPdfPath_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPdfPath.Click
+    Private Sub cmdPdfPath_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPdfPath.Click
         Dim strFolder As String
 
         strFolder = strGetFolder()

@@ -22,7 +22,7 @@ Partial Class frmUp
     Friend WithEvents lblCurrent As System.Windows.Forms.Label
     Friend WithEvents cmnu As System.Windows.Forms.ContextMenu
     Friend WithEvents mnuCopy As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPathCopy As System.Windows.Forms.MenuItem
     '中で変更する場合は、Windows フォーム デザイナを使用してください。  
     'コード エディタを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
@@ -35,7 +35,7 @@ Partial Class frmUp
         Me.lblCurrent = New System.Windows.Forms.Label
         Me.cmnu = New System.Windows.Forms.ContextMenu
         Me.mnuCopy = New System.Windows.Forms.MenuItem
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
+        Me.mnuPathCopy = New System.Windows.Forms.MenuItem
         CType(Me.picV, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -81,17 +81,17 @@ Partial Class frmUp
         '
         'cmnu
         '
-        Me.cmnu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuCopy, Me.MenuItem1})
+        Me.cmnu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuCopy, Me.mnuPathCopy})
         '
         'mnuCopy
         '
         Me.mnuCopy.Index = 0
         Me.mnuCopy.Text = "画像をコピー"
         '
-        'MenuItem1
+        'mnuPathCopy
         '
-        Me.MenuItem1.Index = 1
-        Me.MenuItem1.Text = "パスをコピー"
+        Me.mnuPathCopy.Index = 1
+        Me.mnuPathCopy.Text = "パスをコピー"
         '
         'frmUp
         '

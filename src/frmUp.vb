@@ -248,7 +248,7 @@ Public Class frmUp
     ''' <summary>
     ''' Handles SizeChanged, so every resize reapplies the size, saves it and redraws.
     ''' </summary>
-    Private Sub frmUp_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub frmUp_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         SetSize()
 
     End Sub
@@ -273,7 +273,7 @@ Public Class frmUp
     '戻り値  :なし
     '備考    : 
     '=================================================================
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+    Private Sub mnuPathCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPathCopy.Click
 
         ' Copies the file path as text.
         Clipboard.SetDataObject(objPictureArray(intCurrentPicture).PictureId)

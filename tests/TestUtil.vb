@@ -70,7 +70,7 @@ Module TestUtil
                               frmLogin.txtPassword.Text = strPassword
                               frmLogin.cmdLogon.PerformClick()
                           End Sub)
-            frm.cmbLogin.PerformClick()
+            frm.cmdLogin.PerformClick()
         End Using
     End Sub
 

@@ -26,7 +26,7 @@ Public Class TestsLogon
                                       Sub(f) Answer(f, DialogResult.OK),
                                       Sub(f) Answer(f, DialogResult.OK))
         Using objDialogs
-            frm.cmbLogin.PerformClick()
+            frm.cmdLogin.PerformClick()
         End Using
         Assert.IsTrue(blnRefused)
         Assert.AreEqual({"写真マネージャ2-ログイン", "所有者IDまたはパスワードが違います。", "所有者IDを入力してください。"}, objDialogs.Seen)

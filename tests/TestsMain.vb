@@ -39,31 +39,31 @@ Public Class TestsMain
         Dim frm As frmMain = StartMain()
 
         frm.txtSearchKeyword.Text = "旅行"
-        frm.cmbSearchExe.PerformClick()
+        frm.cmdSearchExe.PerformClick()
         Assert.AreEqual("00001", ListIds(frm))
         frm.txtSearchKeyword.Text = "花火"
-        frm.cmbSearchExe.PerformClick()
+        frm.cmdSearchExe.PerformClick()
         Assert.AreEqual("00003", ListIds(frm))
 
-        frm.cmbClear.PerformClick()
+        frm.cmdClear.PerformClick()
         Assert.AreEqual("", frm.txtSearchKeyword.Text)
         frm.cmbSearchYear.SelectedItem = "2009"
         Assert.AreEqual(New Object() {"", "06", "10"}, frm.cmbSearchMonth.Items.Cast(Of Object).ToArray())
-        frm.cmbSearchExe.PerformClick()
+        frm.cmdSearchExe.PerformClick()
         Assert.AreEqual("00002,00001", ListIds(frm))
         frm.cmbSearchMonth.SelectedItem = "10"
-        frm.cmbSearchExe.PerformClick()
+        frm.cmdSearchExe.PerformClick()
         Assert.AreEqual("00002", ListIds(frm))
 
-        frm.cmbClear.PerformClick()
+        frm.cmdClear.PerformClick()
         frm.cmbSearchOwner.SelectedItem = "admin"
-        frm.cmbSearchExe.PerformClick()
+        frm.cmdSearchExe.PerformClick()
         Assert.AreEqual("00002", ListIds(frm))
 
-        frm.cmbClear.PerformClick()
+        frm.cmdClear.PerformClick()
         frm.cmbSort.SelectedIndex = 2
         frm.cmbSortMethod.SelectedIndex = 0
-        frm.cmbSearchExe.PerformClick()
+        frm.cmdSearchExe.PerformClick()
         Assert.AreEqual("00001,00003,00002", ListIds(frm))
         Assert.AreEqual("件数：3", frm.lblCount.Text)
         Assert.AreEqual("2", g_objIni.ReadIni("appset", "sort"))

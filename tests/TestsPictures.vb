@@ -108,7 +108,7 @@ Public Class TestsPictures
                                           frmView.hsb.Value = 5
                                           strAfter = frmView.lblCurrent.Text
                                           frmView.cmbSize.SelectedIndex = 2
-                                          frmView.MenuItem1.PerformClick()
+                                          frmView.mnuPathCopy.PerformClick()
                                           frmView.Close()
                                       End Sub, Sub(f) Answer(f, DialogResult.OK))
         Using objDialogs
