@@ -39,9 +39,7 @@ Public Class clsImport
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub import()
-        Dim db As clsMyDb = Nothing
-
-        db = New clsMyDb()
+        Dim db As New clsMyDb(g_strConStr)
 
         blnProcStop = False
         blnProcessing = True
@@ -65,10 +63,7 @@ Public Class clsImport
             Exit Sub
         End If
 
-        db = New clsMyDb(g_strConStr)
-
-        Dim vntTemp As New Object
-        vntTemp = Now()
+        Dim dateCreate As Date = Now()
 
         Dim dateGroupDate As Date
 
@@ -77,8 +72,6 @@ Public Class clsImport
         Dim lngMaxId As Long
 
         Dim clOriginal As clsPicture
-
-        vntTemp = CStr(vntTemp)
 
         ' The next group id is 1 for an empty table, otherwise MAX + 1, written as five digits (42
         ' becomes "00042").
@@ -138,8 +131,8 @@ Public Class clsImport
                         ' "0" only after its file loop. A stop exits before that, leaving the
                         ' current group at "I".
                         clGroup.Status = "I"
-                        clGroup.CreateDate = CDate(vntTemp)
-                        clGroup.UpdateDate = CDate(vntTemp)
+                        clGroup.CreateDate = dateCreate
+                        clGroup.UpdateDate = dateCreate
                         clGroup.DataInsert()
                     End If
                 Else
@@ -221,15 +214,11 @@ Public Class clsImport
 
     'インポード可能なファイル数を返す
     Private Function GetImportCnt() As Integer
-        Dim db As clsMyDb = Nothing
+        Dim db As New clsMyDb(g_strConStr)
 
         Dim blnImportedGrp As Boolean
 
-        db = New clsMyDb
-
         Dim lngCnt As Integer = 0
-
-        db = New clsMyDb(g_strConStr)
 
         Dim strDirs() As String
         If strImportMethod = "sumgroup" Then
@@ -242,13 +231,9 @@ Public Class clsImport
         Dim i As Integer
         Dim j As Integer
 
-        Dim strFolderName As String
         Dim strFiles() As String
 
         For i = 0 To strDirs.Length - 1
-            'グループ名選択
-            strFolderName = strDirs(i).Substring(strDirs(i).LastIndexOf("\") + 1)
-
             'ファイル取得
             strFiles = Array.FindAll(System.IO.Directory.GetFiles(strDirs(i)), Function(s) LCase(s).EndsWith(".jpg"))
 
@@ -288,11 +273,8 @@ Public Class clsImport
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub SetGNameDate(ByVal strValue As String, ByRef strRtnTitle As String, ByRef dateRtnDate As Date)
-        Dim db As clsMyDb = Nothing
-
-        db = New clsMyDb()
         'フォルダに日付が入っているかチェック
-        db = New clsMyDb(g_strConStr)
+        Dim db As New clsMyDb(g_strConStr)
         Dim intLen As Short = 0
         Dim strDateStr() As String
 

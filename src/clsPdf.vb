@@ -9,7 +9,7 @@ Public Class clsPdf
     Private objPictureArray() As clsPicture
     Private objPicGroup As clsPicGroup
     Private strPictureWorkArray(,) As String
-    Private intColumns As String
+    Private intColumns As Short
     Private intTextMethodIndex As Short
     Private intPdfHeight As Short
     Private intPdfWidth As Short
@@ -21,7 +21,7 @@ Public Class clsPdf
     Private strPdfPath As String
     Private blnProcessing As Boolean = False
     Private blnCancel As Boolean = False
-    Private intWorkPicCount As String
+    Private intWorkPicCount As Short
     Private intPrintedCount As Short
     Private blnResultOk As Boolean
     Private strMessage As String
@@ -110,7 +110,6 @@ Public Class clsPdf
         Dim img As com.lowagie.text.Image
         Dim intListWidth As Short
         Dim intAreaHeight As Short, intAreaWidth As Short
-        Dim pw As com.lowagie.text.pdf.PdfWriter
         Dim rec As com.lowagie.text.Rectangle
         Dim strFontPath As String
         Dim pdfPrintCell As com.lowagie.text.pdf.PdfPCell
@@ -136,14 +135,14 @@ Public Class clsPdf
 
             g_objProcLog.write("PrintList", "I", "用紙定義：サイズX=" & pdf.PageSize.width() & "　サイズY=" & pdf.PageSize.height())
             strPdfPath = g_strCurrentPath & "\picture.pdf"
-            pw = com.lowagie.text.pdf.PdfWriter.getInstance( _
+            com.lowagie.text.pdf.PdfWriter.getInstance( _
                 pdf, New FileStream(strPdfPath, FileMode.Create))
             pdf.open()
             pdf.setMargins(intMarginLeft * 2.83, intMarginRight * 2.83, intMarginTop * 2.83, intMarginBottom * 2.83)
             pdf.setMarginMirroring(True)
             intAreaWidth = pdf.PageSize.width() - intMarginLeft * 2.83 - intMarginRight * 2.83
             intAreaHeight = pdf.PageSize.height() - intMarginTop * 2.83 - intMarginBottom * 2.83
-            g_objProcLog.write("PrintList", "I", "印刷領域：サイズX=" & CShort(intAreaWidth) & "　サイズY=" & CShort(intAreaHeight))
+            g_objProcLog.write("PrintList", "I", "印刷領域：サイズX=" & intAreaWidth & "　サイズY=" & intAreaHeight)
             ' Each column gets an equal share of the area. An area width of 538 over 4 columns
             ' gives 134.5, which is rounded to the even Short 134.
             intListWidth = intAreaWidth / intColumns
@@ -160,10 +159,10 @@ Public Class clsPdf
             ' each. Width 134 gives a cell height of 100 (100.5 rounded to even) and a picture of
             ' 121 by 90.
             Dim intCellHeight As Short = intListWidth * 0.75
-            g_objProcLog.write("PrintList", "I", "1列の幅=" & CShort(intListWidth) & "　列の高さ=" & CShort(intCellHeight))
+            g_objProcLog.write("PrintList", "I", "1列の幅=" & intListWidth & "　列の高さ=" & intCellHeight)
             Dim intImageWidth As Short = intListWidth * 0.9
             Dim intImageHeight As Short = intCellHeight * 0.9
-            g_objProcLog.write("PrintList", "I", "写真の幅=" & CShort(intImageWidth) & "　列の高さ=" & CShort(intImageHeight))
+            g_objProcLog.write("PrintList", "I", "写真の幅=" & intImageWidth & "　列の高さ=" & intImageHeight)
 
             'PDF出力処理
             MakeWorkArrayPicture(intImageWidth, intImageHeight)
@@ -234,7 +233,7 @@ Public Class clsPdf
             ' Pads the last table row with empty cells so it holds Columns cells, at the height
             ' taken from the last picture's psCell and ptCell. When the last row is already full,
             ' no cells are added.
-            For m = 1 To CShort(intColumns - intListCount)
+            For m = 1 To intColumns - intListCount
                 '空白を作る
                 pdfPrintCell = New com.lowagie.text.pdf.PdfPCell(New _
                     com.lowagie.text.Paragraph(""))
@@ -290,8 +289,7 @@ Public Class clsPdf
                 intPrintPicRecordCount += 1
             End If
         Next
-        g_objProcLog.write("MakeWorkArrayPicture", "I", "出力対象写真：" & CShort(intPrintPicRecordCount))
-        strPdfWorkPath = g_strCurrentPath & "/pdfwork"
+        g_objProcLog.write("MakeWorkArrayPicture", "I", "出力対象写真：" & intPrintPicRecordCount)
         If Not System.IO.Directory.Exists(strPdfWorkPath) Then
             System.IO.Directory.CreateDirectory(strPdfWorkPath)
         End If

@@ -366,7 +366,6 @@ Public Class clsPicGroup
         ' Status, hidden and private flags start as "0", the same value DbDataSet writes when one
         ' is blank.
         strStatus = "0"     '状態
-        strStatus = "0"
         'グループ表示
         strHiddenFlag = "0"  '隠し制御
         'オーナーなし

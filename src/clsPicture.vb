@@ -336,8 +336,8 @@ Public Class clsPicture
                 ' width, height, angle, disp_method and print_count are converted without a null
                 ' check, so a NULL in any of them makes the conversion throw. CShort also throws above
                 ' 32767.
-                intWidth = CShort(CInt(objDR("width")))
-                intHeight = CShort(CInt(objDR("height")))
+                intWidth = CShort(objDR("width"))
+                intHeight = CShort(objDR("height"))
                 If IsDBNull(objDR("modify_date_time")) Then
                     ' Nothing for a Date is DateTime.MinValue. DbDataSet compares against that same
                     ' value and writes NULL, so a NULL date round-trips.
@@ -350,7 +350,7 @@ Public Class clsPicture
                 Else
                     dateTalk = CDate(objDR("talk_date_time"))
                 End If
-                intAngle = CShort(CInt(objDR("angle")))
+                intAngle = CShort(objDR("angle"))
                 strDispMethod = CStr(objDR("disp_method"))
                 intPrintCount = CInt(objDR("print_count"))
                 If IsDBNull(objDR("comment")) Then
@@ -571,7 +571,7 @@ Public Class clsPicture
             If IsDBNull(obj_db.DLookUp("picture", "MAX(preview_id)", "")) = False Then
                 ' The new ID is one more than the largest stored, and starts at 1 when none is
                 ' stored.
-                intPreviewId = CInt((obj_db.DLookUp("picture", "MAX(preview_id)", ""))) + 1
+                intPreviewId = CInt(obj_db.DLookUp("picture", "MAX(preview_id)", "")) + 1
             Else '存在しない場合(縮小画像が作成されていない場合)
                 intPreviewId = 1
             End If
@@ -687,7 +687,7 @@ Public Class clsPicture
 
         '印刷回数
         If intPrintCount = 0 Then
-            strInsPrintCount = CStr(0)
+            strInsPrintCount = "0"
         Else
             strInsPrintCount = CStr(intPrintCount)
         End If

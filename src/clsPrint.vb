@@ -44,7 +44,6 @@ Public Class clsPrint
         Dim intPictureIdx As Integer
 
         'コピーで読み込む。
-        objPictureArray = Nothing
         ' Array.Clone copies only the array, so the clsPicture objects stay shared with the
         ' caller.
         objPictureArray = CType(p_objPictureArray.Clone(), clsPicture())
@@ -203,9 +202,9 @@ Public Class clsPrint
                 ' For a 1100 x 850 area, the date goes at x 962 and y 786, in 16-point text.
                 intDate_x = CInt(intImgWidth * 175 / 200)
                 intDate_Y = CInt(intImgHeight * 185 / 200)
-                intTextFontSize = CInt((intImgWidth + intImgHeight) * 1 / 120)
+                intTextFontSize = CInt((intImgWidth + intImgHeight) / 120)
 
-                datDateData = DirectCast(datePrintPicDateArray(intPrintedCnt), Date)
+                datDateData = datePrintPicDateArray(intPrintedCnt)
 
                 ' DrawString の文字は写真のあるページでは印刷されないため、同じ位置、色、大きさの文字の形を塗る
                 ' （ポイントを 1/100 インチにする）

@@ -66,7 +66,7 @@ Public Class frmImport
 
         Dim i As Int16
         ' With no saved settings the range is 0 To -1 and the loop does not run.
-        For i = 0 To CType(objAutoImport.Length - 1, Int16)
+        For i = 0 To objAutoImport.Length - 1
             cmbAutoImport.Items.Add(objAutoImport(i).ImportPath)
         Next
 
@@ -218,7 +218,7 @@ Public Class frmImport
         Dim i As Int16
         ' Count is below 2 here, so at most one entry is checked and removing it cannot shift an
         ' index still to visit.
-        For i = 0 To CType(cmbAutoImport.Items.Count - 1, Int16)
+        For i = 0 To cmbAutoImport.Items.Count - 1
             If cmbAutoImport.Items(i) = txtFolder.Text Then
                 cmbAutoImport.Items.Remove(cmbAutoImport.Items(i))
             End If

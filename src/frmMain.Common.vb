@@ -154,7 +154,6 @@ Partial Public Class frmMain
             Return ""
         End If
 
-        Dim strResult As String
         Dim lng現在 As Long
         Dim lng基準月 As Long
         Dim lng基準 As Long

@@ -29,7 +29,6 @@ Partial Public Class frmMain
         ' The handler tells comment boxes from print counts by the "txt" name prefix, so renaming
         ' a control changes where its text goes.
         If sender.Name.ToString().Substring(0, 3) = "txt" Then
-            objCtrl = New TextBox
             objCtrl = CType(sender, TextBox)
             Select Case objCtrl.Name
                 Case "txtComment1"
@@ -53,7 +52,6 @@ Partial Public Class frmMain
                     MsgBox("エラーが発生しました。", MsgBoxStyle.Exclamation, "エラー")
             End Select
         Else
-            objCtrl = New NumericUpDown
             objCtrl = CType(sender, NumericUpDown)
             Select Case objCtrl.Name
                 Case "nudPrintCnt1"
@@ -209,8 +207,7 @@ Partial Public Class frmMain
 
         Dim intBoxIdx As Integer
         Dim lngIdx As Long
-        Dim cmbObj As New ComboBox
-        cmbObj = CType(sender, ComboBox)
+        Dim cmbObj As ComboBox = CType(sender, ComboBox)
 
         If objPictureArray Is Nothing Or blnDispPicProc Then
             Exit Sub

@@ -112,9 +112,7 @@ Partial Public Class frmMain
     '---------------------------------------------------------------------------------------------
     Private Sub DispDateGroup()
         Dim objCriGroup As clsPicGroup()
-        Dim objListGroup As clsPicGroup()
         Dim objList As clsObjList
-        Dim strBackColor As String = ""
         Dim objMyDb As New clsMyDb()
         Dim strList(4) As String
 

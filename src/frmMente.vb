@@ -32,8 +32,6 @@ Public Class frmMente
     End Sub
 
     Private Sub dgdGroup_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgdGroup.EditingControlShowing
-        Dim dg As DataGridView = DirectCast(sender, DataGridView)
-
         If TypeOf e.Control Is DataGridViewComboBoxEditingControl Then
             dgdGroupCbCtrl = CType(e.Control, DataGridViewComboBoxEditingControl)
             RemoveHandler dgdGroupCbCtrl.SelectedIndexChanged, AddressOf dgdGroupComboBox_SelectedIndexChanged
@@ -150,7 +148,6 @@ Public Class frmMente
         Dim objMyDb As New clsMyDb()
         Dim aryPicGroup As clsPicGroup()
         Dim objLists As clsObjList
-        Dim strWhere As String = ""
 
         Dim blnHiddenFlag As Boolean
         Dim blnPrivateFlag As Boolean
@@ -441,7 +438,6 @@ Public Class frmMente
 
         End If
 
-        objLists = Nothing
         objLists = New clsObjList()
         '属する写真がなくなったユーザをブランク
         objLists.Where = "NOT EXISTS(SELECT * FROM owner WHERE owner.owner_id = pg.owner_id) AND pg.owner_id IS NOT NULL"
@@ -452,7 +448,6 @@ Public Class frmMente
             aryPicGroup(i).Update()
         Next
 
-        objLists = Nothing
         objLists = New clsObjList()
         '属するAutoImportがなくなったユーザをブランク
         objLists.Where = "NOT EXISTS(SELECT * FROM owner WHERE owner.owner_id = autoimport.owner_id) AND autoimport.owner_id IS NOT NULL"
@@ -507,7 +502,6 @@ Public Class frmMente
 
         objOwner.DeleteData()
 
-        objLists = Nothing
         objLists = New clsObjList()
         '属する写真がなくなったユーザをブランク
         objLists.Where = "NOT EXISTS(SELECT * FROM owner WHERE owner.owner_id = pg.owner_id) AND pg.owner_id IS NOT NULL"
@@ -518,7 +512,6 @@ Public Class frmMente
             aryPicGroup(i).Update()
         Next
 
-        objLists = Nothing
         objLists = New clsObjList()
         '属するAutoImportがなくなったユーザをブランク
         objLists.Where = "NOT EXISTS(SELECT * FROM owner WHERE owner.owner_id = autoimport.owner_id) AND autoimport.owner_id IS NOT NULL"
