@@ -34,7 +34,7 @@ Module TestMain
     Private Sub _exit(ByVal intStatus As Integer)
     End Sub
 
-    ' J23 用：別プロセスで終了処理を行う。End で終わらなければ 9 を返す
+    ' 終了のテスト用：別プロセスで終了処理を行う。End で終わらなければ 9 を返す
     Private Function ExitScenario() As Integer
         Dim frm As frmMain = StartMain()
         SelectGroup(frm, 0)

@@ -1,4 +1,4 @@
-' J5 グループの編集と保存、J23 終了
+' グループの編集と保存、終了
 <TestFixture>
 Public Class TestsEdit
     Inherits TestBase
@@ -17,7 +17,7 @@ Public Class TestsEdit
     End Function
 
     <Test>
-    Public Sub J5_EditedGroupIsCheckedAndSaved()
+    Public Sub EditedGroupIsCheckedAndSaved()
         Dim frm As frmMain = StartWithGroups()
         Dim objDialogs As New Dialogs(Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK),
                                       Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK),
@@ -58,7 +58,7 @@ Public Class TestsEdit
     End Sub
 
     <Test>
-    Public Sub J5_UnsavedChangesArePromptedBeforeLeavingTheGroup()
+    Public Sub UnsavedChangesArePromptedBeforeLeavingTheGroup()
         Dim frm As frmMain = StartWithGroups()
         frm.txtGroupName.Text = "変更1"
         Using New Dialogs(Sub(f) Answer(f, DialogResult.Cancel))
@@ -89,7 +89,7 @@ Public Class TestsEdit
     End Sub
 
     <Test>
-    Public Sub J23_ExitPromptsThenEndsTheWholeProgram()
+    Public Sub ExitPromptsThenEndsTheWholeProgram()
         AddGroup("00001", "旅行", #6/14/2009#)
         AddPicture("00001", "a")
         Dim objInfo As New ProcessStartInfo("mono", """" & strDir & "/picmng.Tests.exe"" exit") With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.UTF8}

@@ -1,4 +1,4 @@
-' J16 取込、J17 自動取込の登録、J18 自動取込、J24 未完了グループの削除、フォルダ名からのグループ名と日付
+' 取込、自動取込の登録、自動取込、未完了グループの削除、フォルダ名からのグループ名と日付
 <TestFixture>
 Public Class TestsImport
     Inherits TestBase
@@ -34,7 +34,7 @@ Public Class TestsImport
     End Function
 
     <Test>
-    Public Sub J16_BulkImportMakesAGroupPerSubfolderAndAddsOnlyNewFiles()
+    Public Sub BulkImportMakesAGroupPerSubfolderAndAddsOnlyNewFiles()
         MakeJpeg(strRoot & "/20090614旅行/a.jpg", 640, 480, "2009:06:14 09:30:00")
         MakeJpeg(strRoot & "/20090614旅行/b.jpg", 320, 240)
         ' 拡張子が大文字だけのフォルダもグループになる
@@ -69,7 +69,7 @@ Public Class TestsImport
     End Sub
 
     <Test>
-    Public Sub J16_OneGroupImportTakesTheFolderWithTheLoggedOnOwner()
+    Public Sub OneGroupImportTakesTheFolderWithTheLoggedOnOwner()
         MakeJpeg(strRoot & "/20090614旅行/a.jpg", 640, 480)
         MakeJpeg(strRoot & "/20090614旅行/sub/b.jpg", 640, 480)
         g_objLogonOwner = New clsOwner("admin")
@@ -91,7 +91,7 @@ Public Class TestsImport
     End Sub
 
     <Test>
-    Public Sub J16_CancelStopsTheImport()
+    Public Sub CancelStopsTheImport()
         For i As Integer = 1 To 30
             MakeJpeg(strRoot & "/20090614旅行/" & i & ".jpg", 1600, 1200)
         Next
@@ -105,7 +105,7 @@ Public Class TestsImport
     End Sub
 
     <Test>
-    Public Sub J17_AutoImportEntriesAreSavedAtMostTwoAndDeleted()
+    Public Sub AutoImportEntriesAreSavedAtMostTwoAndDeleted()
         Dim objDialogs As New Dialogs(Sub(f)
                                           Dim frmImp As frmImport = CType(f, frmImport)
                                           frmImp.cmdAdd.PerformClick()
@@ -142,7 +142,7 @@ Public Class TestsImport
     End Sub
 
     <Test>
-    Public Sub J18_SavedFoldersAreImportedInTheBackgroundAtStart()
+    Public Sub SavedFoldersAreImportedInTheBackgroundAtStart()
         MakeJpeg(strRoot & "/20090614旅行/a.jpg", 640, 480)
         MakeJpeg(strRoot & "/2009-07-01/b.jpg", 640, 480)
         Dim objEntry As New clsAutoImport
@@ -176,7 +176,7 @@ Public Class TestsImport
     End Sub
 
     <Test>
-    Public Sub J24_OpeningTheImportDialogDropsUnfinishedGroups()
+    Public Sub OpeningTheImportDialogDropsUnfinishedGroups()
         AddGroup("00001", "取込済み")
         AddGroup("00002", "取込中断", strStatus:="I")
         AddPicture("00001", "a")

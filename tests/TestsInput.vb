@@ -1,4 +1,4 @@
-' J9 印刷枚数一括指定、J10 他グループ結合（frmInput）
+' 印刷枚数一括指定、他グループ結合（frmInput）
 <TestFixture>
 Public Class TestsInput
     Inherits TestBase
@@ -31,7 +31,7 @@ Public Class TestsInput
     End Function
 
     <Test>
-    Public Sub J9_PrintCountGoesToEveryPictureAndIsSaved()
+    Public Sub PrintCountGoesToEveryPictureAndIsSaved()
         Dim frm As frmMain = StartWithGroups()
         ' 150 は印刷枚数欄の上限（100）を超えるため拒否され、メイン画面に届かない
         Dim objDialogs As New Dialogs(Enter("-1", "2枚", "150", "3"), Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK),
@@ -50,7 +50,7 @@ Public Class TestsInput
     End Sub
 
     <Test>
-    Public Sub J10_JoinedGroupBecomesAChildAndShowsUnderTheGroup()
+    Public Sub JoinedGroupBecomesAChildAndShowsUnderTheGroup()
         Dim frm As frmMain = StartWithGroups()
         Dim objDialogs As New Dialogs(Enter("", "00001", "00009", "00002"), Sub(f) Answer(f, DialogResult.OK),
                                       Sub(f) Answer(f, DialogResult.OK), Sub(f) Answer(f, DialogResult.OK),

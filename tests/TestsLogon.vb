@@ -1,10 +1,10 @@
-' J8 ログイン／ログアウト
+' ログイン／ログアウト
 <TestFixture>
 Public Class TestsLogon
     Inherits TestBase
 
     <Test>
-    Public Sub J8_OwnerLogsOnSeesPrivateGroupsAndLogsOff()
+    Public Sub OwnerLogsOnSeesPrivateGroupsAndLogsOff()
         AddGroup("00001", "公開", #6/14/2009#)
         AddGroup("00002", "管理者の非公開", #6/15/2009#, "admin", "1")
         Dim frm As frmMain = StartMain()
@@ -40,7 +40,7 @@ Public Class TestsLogon
     End Sub
 
     <Test>
-    Public Sub J8_CancelKeepsTheOwnerLoggedOff()
+    Public Sub CancelKeepsTheOwnerLoggedOff()
         Dim frm As frmMain = StartMain()
         Using New Dialogs(Sub(f) CType(f, frmLogon).cmdCancel.PerformClick())
             frm.mnuLogin.PerformClick()

@@ -1,10 +1,10 @@
-' J1 起動、J2 グループ検索
+' 起動、グループ検索
 <TestFixture>
 Public Class TestsMain
     Inherits TestBase
 
     <Test>
-    Public Sub J1_StartListsPublicTopLevelGroupsAndRestoresIni()
+    Public Sub StartListsPublicTopLevelGroupsAndRestoresIni()
         AddGroup("00001", "20090614旅行", #6/14/2009#)
         AddGroup("00002", "非表示", #6/20/2009#, strHidden:="1")
         AddGroup("00003", "他人非表示", #6/21/2009#, "admin", "1")
@@ -31,7 +31,7 @@ Public Class TestsMain
     End Sub
 
     <Test>
-    Public Sub J2_SearchNarrowsAndSortsTheList()
+    Public Sub SearchNarrowsAndSortsTheList()
         AddGroup("00001", "20090614旅行", #6/14/2009#)
         AddGroup("00002", "運動会", #10/5/2009#, "admin", "0")
         AddGroup("00003", "花見", #4/2/2010#)

@@ -1,4 +1,4 @@
-' J11 グループ削除、J13 フォルダを開く、J19 J20 データメンテナンス、J21 初期化、J22 ヘルプ
+' グループ削除、フォルダを開く、データメンテナンス、初期化、ヘルプ
 <TestFixture>
 Public Class TestsMaintenance
     Inherits TestBase
@@ -28,7 +28,7 @@ Public Class TestsMaintenance
     End Function
 
     <Test>
-    Public Sub J11_DeleteGroupRemovesPicturesPreviewsAndChildGroups()
+    Public Sub DeleteGroupRemovesPicturesPreviewsAndChildGroups()
         AddGroup("00001", "旅行")
         AddGroup("00002", "旅行２日目", strParent:="00001", strStatus:="C")
         AddGroup("00003", "運動会")
@@ -51,7 +51,7 @@ Public Class TestsMaintenance
     End Sub
 
     <Test>
-    Public Sub J13_OpenFolderHandsTheFolderToTheOpener()
+    Public Sub OpenFolderHandsTheFolderToTheOpener()
         AddGroup("00001", "旅行")
         AddGroup("00002", "消えたフォルダ")
         AddPicture("00001", "a")
@@ -72,7 +72,7 @@ Public Class TestsMaintenance
     End Sub
 
     <Test>
-    Public Sub J22_HelpHandsTheManualToTheOpener()
+    Public Sub HelpHandsTheManualToTheOpener()
         Dim frm As frmMain = StartMain()
         frm.mnuHelp.PerformClick()
         Assert.AreEqual(strDir & "/マニュアル.pdf", Opened())
@@ -90,7 +90,7 @@ Public Class TestsMaintenance
     End Sub
 
     <Test>
-    Public Sub J19_GroupMaintenanceSearchesAndSavesTheRow()
+    Public Sub GroupMaintenanceSearchesAndSavesTheRow()
         AddGroup("00001", "旅行", #6/14/2009#)
         AddGroup("00002", "旅行２日目", #6/15/2009#, strParent:="00001", strStatus:="C")
         AddGroup("00003", "運動会", #10/5/2009#, "admin")
@@ -165,7 +165,7 @@ Public Class TestsMaintenance
     End Sub
 
     <Test>
-    Public Sub J20_RootOwnerAddsAndDeletesOwnersAndOrphanedIdsAreCleared()
+    Public Sub RootOwnerAddsAndDeletesOwnersAndOrphanedIdsAreCleared()
         Dim frm As frmMain = StartMain()
         LogOn(frm, "admin", "admin")
         Dim strIds As String = ""
@@ -204,7 +204,7 @@ Public Class TestsMaintenance
     End Sub
 
     <Test>
-    Public Sub J20_OtherOwnersSeeOnlyThemselves()
+    Public Sub OtherOwnersSeeOnlyThemselves()
         Dim objOwner As New clsOwner With {.OwnerId = "bob", .OwnerName = "ボブ", .Password = "pw"}
         objOwner.Insert()
         Dim frm As frmMain = StartMain()
@@ -220,7 +220,7 @@ Public Class TestsMaintenance
     End Sub
 
     <Test>
-    Public Sub J21_InitializeNeedsARootOwnerAndTwoConfirmations()
+    Public Sub InitializeNeedsARootOwnerAndTwoConfirmations()
         Dim objOwner As New clsOwner With {.OwnerId = "bob", .OwnerName = "ボブ", .Password = "pw"}
         objOwner.Insert()
         AddGroup("00001", "旅行")

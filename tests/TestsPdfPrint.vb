@@ -1,4 +1,4 @@
-' J14 印刷、J15 PDF出力
+' 印刷、PDF出力
 <TestFixture>
 Public Class TestsPdfPrint
     Inherits TestBase
@@ -41,7 +41,7 @@ Public Class TestsPdfPrint
     End Function
 
     <Test>
-    Public Sub J15_OnePicturePerPageGivesOnePagePerCopy()
+    Public Sub OnePicturePerPageGivesOnePagePerCopy()
         Dim frm As frmMain = StartWithGroup()
         Dim strInfo As String = ExportPdf(frm, Sub(f)
                                                    f.rdbOutMethPic.Checked = True
@@ -57,7 +57,7 @@ Public Class TestsPdfPrint
     End Sub
 
     <Test>
-    Public Sub J15_AlbumHoldsTheChosenColumnsWithJapaneseCaptions()
+    Public Sub AlbumHoldsTheChosenColumnsWithJapaneseCaptions()
         Dim frm As frmMain = StartWithGroup()
         ExportPdf(frm, Sub(f)
                            f.rdbOutMethList.Checked = True
@@ -76,7 +76,7 @@ Public Class TestsPdfPrint
     End Sub
 
     <Test>
-    Public Sub J15_CancelAndBadSettingsAreRefused()
+    Public Sub CancelAndBadSettingsAreRefused()
         AddGroup("00002", "多数")
         For i As Integer = 1 To 30
             AddPicture("00002", "p" & i)
@@ -121,7 +121,7 @@ Public Class TestsPdfPrint
     End Function
 
     <Test>
-    Public Sub J14_PrintListsPrinterPaperSizesAndPrintsOnePagePerCopy()
+    Public Sub PrintListsPrinterPaperSizesAndPrintsOnePagePerCopy()
         Dim frm As frmMain = StartWithGroup()
         Dim dateStart As Date = Now.AddSeconds(-1)
         Dim intSizes As Integer

@@ -1,4 +1,4 @@
-' J3 グループの表示、J4 表示設定、J6 拡大表示、J7 ボックスからのコピー、J12 プレビュー画像
+' グループの表示、表示設定、拡大表示、ボックスからのコピー、プレビュー画像
 <TestFixture>
 Public Class TestsPictures
     Inherits TestBase
@@ -21,7 +21,7 @@ Public Class TestsPictures
     End Function
 
     <Test>
-    Public Sub J3_SelectingAGroupFillsTheBoxesAndPagesThroughIt()
+    Public Sub SelectingAGroupFillsTheBoxesAndPagesThroughIt()
         Dim frm As frmMain = StartWithGroup()
         Dim objPic As New clsPicture(PicturePath(1))
         objPic.Angle = 90
@@ -65,7 +65,7 @@ Public Class TestsPictures
     End Sub
 
     <Test>
-    Public Sub J4_AngleAndMethodRedrawAndAreSaved()
+    Public Sub AngleAndMethodRedrawAndAreSaved()
         Dim frm As frmMain = StartWithGroup()
         SelectGroup(frm, 0)
         Dim bm As New Bitmap(frm.pic1.Width, frm.pic1.Height)
@@ -87,7 +87,7 @@ Public Class TestsPictures
     End Sub
 
     <Test>
-    Public Sub J6_ZoomViewOpensOnTheClickedPictureAndScrolls()
+    Public Sub ZoomViewOpensOnTheClickedPictureAndScrolls()
         Dim frm As frmMain = StartWithGroup()
         SelectGroup(frm, 0)
         frm.cmdMoveN1.PerformClick()
@@ -123,7 +123,7 @@ Public Class TestsPictures
     End Sub
 
     <Test>
-    Public Sub J7_BoxMenuCopiesThePathAndTheImage()
+    Public Sub BoxMenuCopiesThePathAndTheImage()
         Dim frm As frmMain = StartWithGroup()
         SelectGroup(frm, 0)
         RightClick(frm.pic3)
@@ -142,7 +142,7 @@ Public Class TestsPictures
     End Sub
 
     <Test>
-    Public Sub J12_PreviewsAreMadeShownAndDeleted()
+    Public Sub PreviewsAreMadeShownAndDeleted()
         Dim frm As frmMain = StartWithGroup()
         SelectGroup(frm, 0)
         frm.mnuMakePrev.PerformClick()
